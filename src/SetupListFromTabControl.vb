@@ -1,0 +1,77 @@
+''' <summary>
+''' Shows the pages of a TabControl as grid rows and hides its headers. The row index doubles as the
+''' tab index.
+''' </summary>
+Public Class SetupListFromTabControl
+    Private mSourceTab As TabControl
+
+    Public Sub Init(ByVal SourceTab As TabControl)
+        ' Handles already wires this handler. Removing it here and adding it at the end keeps it
+        ' attached once, even on repeated Init calls, and silent while the grid is bound.
+        RemoveHandler lstEinstellungen.SelectionChanged, AddressOf lstEinstellungen_SelectionChanged
+        mSourceTab = SourceTab
+        With mSourceTab
+            .SuspendLayout()
+            .SizeMode = TabSizeMode.Fixed
+            ' Fixed size, button appearance and a height of 1 squeeze the headers so the grid
+            ' drives navigation.
+            .ItemSize = New Size(0, 1)
+            .Appearance = TabAppearance.Buttons
+            .ResumeLayout()
+        End With
+
+        Dim collT As TabControl.TabPageCollection = mSourceTab.TabPages
+        ' Columns are generated from TabPage properties, and only Text and BackgroundImage stay
+        ' visible.
+        lstEinstellungen.DataSource = collT
+        With lstEinstellungen
+            .ColumnHeadersVisible = False
+            .RowHeadersVisible = False
+            .AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill
+            .ColumnHeadersHeightSizeMode = DataGridViewColumnHeadersHeightSizeMode.DisableResizing
+            .CellBorderStyle = DataGridViewCellBorderStyle.None
+            .AllowUserToResizeColumns = False
+            .AllowUserToResizeRows = False
+            .SelectionMode = DataGridViewSelectionMode.FullRowSelect
+            .BackgroundColor = Color.White
+            For i As Integer = 0 To .Columns.Count - 1
+                If .Columns(i).DataPropertyName = "Text" Then
+                    .Columns(i).DisplayIndex = 1
+                    .Columns(i).Width = 15
+                ElseIf .Columns(i).DataPropertyName = "BackgroundImage" Then
+                    .Columns(i).DisplayIndex = 0
+                    .Columns(i).Width = 3
+                Else
+                    .Columns(i).Visible = False
+                End If
+            Next
+        End With
+        ' With no pages there is no first cell, and this throws.
+        lstEinstellungen.FirstDisplayedCell.Selected = True
+        AddHandler lstEinstellungen.SelectionChanged, AddressOf lstEinstellungen_SelectionChanged
+    End Sub
+
+    Private Sub lstEinstellungen_SelectionChanged(sender As Object, e As EventArgs) Handles lstEinstellungen.SelectionChanged
+        ' Rows follow the TabPages order, so the row index is the tab index.
+        mSourceTab.SelectedIndex = lstEinstellungen.CurrentRow.Index
+        lstEinstellungen.Focus()
+    End Sub
+
+    ''' <summary>
+    ''' Matches the page Name, not its Text. No match does nothing.
+    ''' </summary>
+    Public Sub SelectItem(ItemName As String)
+        With mSourceTab
+            For I As Integer = 0 To .TabPages.Count - 1
+                If .TabPages(I).Name = ItemName Then
+                    Dim Index As Integer = I
+                    lstEinstellungen.Rows(Index).Selected = True
+                    .SelectedIndex = Index
+                    lstEinstellungen.Focus()
+                    Exit For
+                End If
+            Next
+        End With
+    End Sub
+
+End Class

@@ -1,0 +1,52 @@
+Partial Class frmEinstellungenDB
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents rb_fillfromtpUserfield_1 As System.Windows.Forms.RadioButton
+    Friend WithEvents rb_fillglobalUserfield_1 As System.Windows.Forms.RadioButton
+    Friend WithEvents lbl_AliasUserfield_1 As System.Windows.Forms.Label
+    Friend WithEvents TabUserfields As System.Windows.Forms.TabControl
+    Friend WithEvents _userfield1 As System.Windows.Forms.TabPage
+    Friend WithEvents _userfield2 As System.Windows.Forms.TabPage
+    Friend WithEvents cb_ActivateUserfield2 As System.Windows.Forms.CheckBox
+    Friend WithEvents tb_userfield2 As System.Windows.Forms.TextBox
+    Friend WithEvents _userfield3 As System.Windows.Forms.TabPage
+    Friend WithEvents btnopenuserlistUserfield_1 As System.Windows.Forms.Button
+    Friend WithEvents rb_noautofillUserfield_1 As System.Windows.Forms.RadioButton
+    Friend WithEvents rb_noautofillUserfield_2 As System.Windows.Forms.RadioButton
+    Friend WithEvents rb_fillfromuserlistUserfield_2 As System.Windows.Forms.RadioButton
+    Friend WithEvents lbl_AliasUserfield_2 As System.Windows.Forms.Label
+    Friend WithEvents gbautofilltype_Userfield_2 As System.Windows.Forms.GroupBox
+    Friend WithEvents rb_fillfromtpUserfield_2 As System.Windows.Forms.RadioButton
+    Friend WithEvents rb_fillglobalUserfield_2 As System.Windows.Forms.RadioButton
+    Friend WithEvents cb_fillfromselectionUserfield_2 As System.Windows.Forms.CheckBox
+    Friend WithEvents rb_autofillUserfield_2 As System.Windows.Forms.RadioButton
+    Friend WithEvents btnopenuserlistUserfield_2 As System.Windows.Forms.Button
+    Friend WithEvents btnopenuserlistUserfield_3 As System.Windows.Forms.Button
+    Friend WithEvents rb_fillfromuserlistUserfield_3 As System.Windows.Forms.RadioButton
+    Friend WithEvents gbautofilltype_Userfield_3 As System.Windows.Forms.GroupBox
+    Friend WithEvents rb_fillfromtpUserfield_3 As System.Windows.Forms.RadioButton
+    Friend WithEvents rb_fillglobalUserfield_3 As System.Windows.Forms.RadioButton
+    Friend WithEvents rb_noautofillUserfield_3 As System.Windows.Forms.RadioButton
+    Friend WithEvents lbl_AliasUserfield_3 As System.Windows.Forms.Label
+    Friend WithEvents cb_fillfromselectionUserfield_3 As System.Windows.Forms.CheckBox
+    Friend WithEvents rb_autofillUserfield_3 As System.Windows.Forms.RadioButton
+    Friend WithEvents gb_doublecheck As System.Windows.Forms.GroupBox
+    Friend WithEvents clb_doublecheck As System.Windows.Forms.CheckedListBox
+    Friend WithEvents _setupGroups As System.Windows.Forms.TabPage
+    Friend WithEvents lbl_setupGroups As System.Windows.Forms.Label
+    Friend WithEvents tabGroups As System.Windows.Forms.TabControl
+    Friend WithEvents _tauschpartnergroup As System.Windows.Forms.TabPage
+    Friend WithEvents grdGroupTP As System.Windows.Forms.DataGridView
+    Friend WithEvents _palettgroup As System.Windows.Forms.TabPage
+    Friend WithEvents btnkillgroup As System.Windows.Forms.Button
+    Friend WithEvents btnaddgroup As System.Windows.Forms.Button
+    Friend WithEvents grdGroupLT As System.Windows.Forms.DataGridView
+    Friend WithEvents btngrouping As System.Windows.Forms.Button
+    Friend WithEvents cb_allowmultilt As System.Windows.Forms.CheckBox
+    Friend WithEvents cb_saldocalc As System.Windows.Forms.CheckBox
+    Friend WithEvents _setupDocuments As System.Windows.Forms.TabPage
+    Friend WithEvents lbl_setupDocuments As System.Windows.Forms.Label
+    Friend WithEvents tb_docpath As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_docpath As System.Windows.Forms.Label
+    Friend WithEvents btnselectdocpath As System.Windows.Forms.Button
+End Class

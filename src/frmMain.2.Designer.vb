@@ -1,0 +1,49 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents mnuMain As System.Windows.Forms.MenuStrip
+    Friend WithEvents mnuprogramToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TauschpartnerToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PalettToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnutpadd As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnutpedit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnultadd As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnultedit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSetupToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents dlgDBopen As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents ss_palkto As System.Windows.Forms.StatusStrip
+    Friend WithEvents ss_connectioninfo As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ss_dbuser As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents dlgDBsave As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents dlgRPRTopen As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents AnalysisToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CallanalysisToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EditanalysisToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SplitContainer2 As System.Windows.Forms.SplitContainer
+    Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents gb_kontosums As System.Windows.Forms.GroupBox
+    Friend WithEvents SplitContainer3 As System.Windows.Forms.SplitContainer
+    Friend WithEvents gb_konto As System.Windows.Forms.GroupBox
+    Friend WithEvents SplitContainer4 As System.Windows.Forms.SplitContainer
+    Friend WithEvents SplitContainer6 As System.Windows.Forms.SplitContainer
+    Friend WithEvents SplitContainer7 As System.Windows.Forms.SplitContainer
+    Friend WithEvents gb_tauschpartner As System.Windows.Forms.GroupBox
+    Friend WithEvents gb_palett As System.Windows.Forms.GroupBox
+    Friend WithEvents btntransact As System.Windows.Forms.Button
+    Friend WithEvents SplitContainer8 As System.Windows.Forms.SplitContainer
+    Friend WithEvents cb_ltstatus As System.Windows.Forms.CheckBox
+    Friend WithEvents lbl_filterLT As System.Windows.Forms.Label
+    Friend WithEvents tbFilterLT As System.Windows.Forms.TextBox
+    Friend WithEvents btnLadungstraegerNew As System.Windows.Forms.Button
+    Friend WithEvents btnLadungstraegerEdit As System.Windows.Forms.Button
+    Friend WithEvents grdLadungstraeger As System.Windows.Forms.DataGridView
+    Friend WithEvents SplitContainer9 As System.Windows.Forms.SplitContainer
+    Friend WithEvents cb_tpstatus As System.Windows.Forms.CheckBox
+    Friend WithEvents lbl_filterTP As System.Windows.Forms.Label
+    Friend WithEvents tbFilterTP As System.Windows.Forms.TextBox
+    Friend WithEvents btnTauschpartnerNew As System.Windows.Forms.Button
+    Friend WithEvents btnTauschpartnerEdit As System.Windows.Forms.Button
+    Friend WithEvents btnmakemain As System.Windows.Forms.Button
+    Friend WithEvents grdTauschpartner As System.Windows.Forms.DataGridView
+    Friend WithEvents cmnu_grid As System.Windows.Forms.ContextMenuStrip
+End Class

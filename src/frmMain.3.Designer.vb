@@ -1,0 +1,51 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents mnusavegridstate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnucolumns As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CreateanalysisToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SplitContainer13 As System.Windows.Forms.SplitContainer
+    Friend WithEvents gb_Anzeigezeitraum As System.Windows.Forms.GroupBox
+    Friend WithEvents cb_abdatum As System.Windows.Forms.CheckBox
+    Friend WithEvents cb_bisdatum As System.Windows.Forms.CheckBox
+    Friend WithEvents dtpbisdatum As System.Windows.Forms.DateTimePicker
+    Friend WithEvents dtpabdatum As System.Windows.Forms.DateTimePicker
+    Friend WithEvents gb_KontoFilter As System.Windows.Forms.GroupBox
+    Friend WithEvents SplitContainer14 As System.Windows.Forms.SplitContainer
+    Friend WithEvents btnerasemain As System.Windows.Forms.Button
+    Friend WithEvents btneraseKontofilter As System.Windows.Forms.Button
+    Friend WithEvents FLPFilter As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents lbl_belegnr As System.Windows.Forms.Label
+    Friend WithEvents tb_belegnr As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_comment As System.Windows.Forms.Label
+    Friend WithEvents tb_comment As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_text As System.Windows.Forms.Label
+    Friend WithEvents tb_text As System.Windows.Forms.TextBox
+    Friend WithEvents lbluserfield1 As System.Windows.Forms.Label
+    Friend WithEvents lbluserfield2 As System.Windows.Forms.Label
+    Friend WithEvents lbluserfield3 As System.Windows.Forms.Label
+    Friend WithEvents btnmakestandardmain As System.Windows.Forms.Button
+    Friend WithEvents tmrDBcheck As System.Windows.Forms.Timer
+    Friend WithEvents cmnu_grid2 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuunlock As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tmrDBstatusbar As System.Windows.Forms.Timer
+    Friend WithEvents MnuinfoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ss_register As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents tabSumgrids As System.Windows.Forms.TabControl
+    Friend WithEvents Summe As System.Windows.Forms.TabPage
+    Friend WithEvents grdKontoSumme As System.Windows.Forms.DataGridView
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MnuexitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lblKontoInfo As System.Windows.Forms.Label
+    Friend WithEvents grdKonto As System.Windows.Forms.DataGridView
+    Friend WithEvents tmrLicenseText As System.Windows.Forms.Timer
+    Friend WithEvents ss_capsLock As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ss_numLock As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ss_LicenceNo As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents HelpProvider1 As System.Windows.Forms.HelpProvider
+    Friend WithEvents MnuhelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuresetgridstate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnudatabaseToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class
