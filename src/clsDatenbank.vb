@@ -957,4 +957,7 @@ Public Class clsDatenbank
     End Sub
 
 #End Region
+    ' TEMPORARY placeholder
+    Public Sub MobilConRefreshLastContact()
+    End Sub
 End Class

@@ -13,7 +13,7 @@ Public Class frmAutoSort
     Private Sub frmAutoSort_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         'Rechte prüfen
-        If Not CheckRight(rightGroups.Checklist, rights.view, True, "") Then
+        If Not CheckRight(rightGroups.rightGroupDocuments, rights.rightAccess, True, "") Then
             Me.Close()
             Exit Sub
         End If

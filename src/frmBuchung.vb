@@ -286,7 +286,7 @@ Public Class frmBuchung
                 '-- If the autonumfield is also distinct for chaintransactions and the page is greater than 0, return --
                 If Me.isFieldDistinct(AutonumRecord.ToString) = True And i > 0 Then Exit For
                 '-- Get next number --
-                If AutonumRecord <> clsEinstellungenDB.AutonumFields.None Then
+                If AutonumRecord <> clsEinstellungenDB.AutonumFields.inactive Then
                     ' A missing or non-numeric AutonumNextNum starts the count at 1. The counter
                     ' is advanced at form load, so a number is used up even if the dialog closes
                     ' without saving.

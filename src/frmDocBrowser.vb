@@ -5,7 +5,7 @@ Public Class frmDocBrowser
 
     Private Sub frmDocbrowser_Load(sender As Object, e As System.EventArgs) Handles Me.Load
         ' Rechte prüfen
-        If Not CheckRight(rightGroups.stammdaten, rights.lesen, True, "") Then
+        If Not CheckRight(rightGroups.rightGroupDocuments, rights.rightAccess, True, "") Then
             ' Exit Sub is needed because Close does not stop the rest of Load from running.
             Me.Close()
             Exit Sub

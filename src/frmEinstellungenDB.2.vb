@@ -8,7 +8,7 @@ Partial Public Class frmEinstellungenDB
     ''' language, setup list, admin-only visibility, trash tab icons, then settings, bindings and
     ''' list fills.
     ''' </summary>
-    Private Sub frmEinstellungen_Load(sender As Object, e As System.EventArgs)
+    Private Sub frmEinstellungen_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
 
         ml.Language_Set(Me)
 
@@ -69,7 +69,7 @@ Partial Public Class frmEinstellungenDB
         ' The tree gets a dummy node and a state image index before it is cleared.
         ' FillUserTreeView therefore always starts on an empty tree.
         Me.tvBenutzer.Nodes.Add("Dummy")
-        Allgemein.TreeNode_SetStateImageIndex(tvBenutzer.Nodes(0), 0)
+        Me.TreeNode_SetStateImageIndex(tvBenutzer.Nodes(0), 0)
         Me.tvBenutzer.Nodes.Clear()
         Me.FillUserTreeView()
 
@@ -131,7 +131,7 @@ Partial Public Class frmEinstellungenDB
             ' iuserfields, and every radio button name ends with the field number. A renamed
             ' control makes Controls.Item return Nothing and the next line throws.
             Dim tmptabpage As TabPage = CType(tabSetup.TabPages("_setupUserfields").Controls.Item("tabUserfields"), TabControl).TabPages(iuserfields - 1)
-            Dim userfieldsettingType As clsEinstellungenDB.UserfieldFillTypes = tmpEinstellungen.Userfield_Fill(iuserfields)
+            Dim userfieldsettingType As clsEinstellungenDB.UserfieldFillTypes = tmpEinstellungen.Userfield_FillType(iuserfields)
             ' A fill type matched by no Case leaves the radio buttons as set in the designer. The
             ' same holds for an unmatched autofill type.
             Select Case userfieldsettingType
@@ -198,7 +198,7 @@ Partial Public Class frmEinstellungenDB
     ''' <summary>
     ''' CloseWithOk is set only by btn_ok_Click. Any other way of closing takes the discard path.
     ''' </summary>
-    Private Sub frmEinstellungen_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub frmEinstellungen_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
         'Save changes, if something changed
         If CloseWithOk Then
             ' The group grids are saved only inside this branch, so grid edits depend on Changed

@@ -240,7 +240,7 @@ Partial Public Class frmEinstellungenDB
     Private Sub btnaddgroup_Click(sender As Object, e As EventArgs) Handles btnaddgroup.Click
         Dim gridToRefresh As New DataGridView
 
-        If Not (CheckRight(rightGroups.Bereich_Gruppen, rights.hinzufügen, True, "")) Then Exit Sub
+        If Not (CheckRight(rightGroups.rightGroupGruppen, rights.rightCreate, True, "")) Then Exit Sub
 
         If tabGroups.SelectedTab.Name = "_tauschpartnergroup" Then
             tmpEinstellungen.TPGruppen.Add("", 0)
@@ -280,7 +280,7 @@ Partial Public Class frmEinstellungenDB
     Private Sub grdGroupTP_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles grdGroupTP.CellClick
         ' Clicks on row or column headers report index -1.
         If e.ColumnIndex < 0 Or e.RowIndex < 0 Then Exit Sub
-        If Not (CheckRight(rightGroups.Bereich_Gruppen, rights.bearbeiten, False, "")) Then Exit Sub
+        If Not (CheckRight(rightGroups.rightGroupGruppen, rights.rightEdit, False, "")) Then Exit Sub
         If Not (grdGroupTP.Columns(e.ColumnIndex).DataPropertyName = "name") Then Exit Sub
 
         grdGroupTP.BeginEdit(True)
@@ -306,7 +306,7 @@ Partial Public Class frmEinstellungenDB
 
     Private Sub grdGroupLT_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles grdGroupLT.CellClick
         If e.ColumnIndex < 0 Or e.RowIndex < 0 Then Exit Sub
-        If Not (CheckRight(rightGroups.Bereich_Gruppen, rights.bearbeiten, False, "")) Then Exit Sub
+        If Not (CheckRight(rightGroups.rightGroupGruppen, rights.rightEdit, False, "")) Then Exit Sub
         If Not (grdGroupLT.Columns(e.ColumnIndex).DataPropertyName = "name") Then Exit Sub
 
         grdGroupLT.BeginEdit(True)
@@ -404,7 +404,7 @@ Partial Public Class frmEinstellungenDB
         Dim eType As Elementtypes
         Dim datagrid As DataGridView
 
-        If Not (CheckRight(rightGroups.Bereich_Gruppierung, rights.gruppierung, True, "")) Then Exit Sub
+        If Not (CheckRight(rightGroups.rightGroupGruppenelemente, rights.rightAccess, True, "")) Then Exit Sub
 
         group = GetGridSpecificGroup()
         datagrid = GetGridSpecificDataGrid()
@@ -441,7 +441,7 @@ Partial Public Class frmEinstellungenDB
         Dim eType As Elementtypes
         Dim datagrid As DataGridView
 
-        If Not (CheckRight(rightGroups.Bereich_Gruppen, rights.löschen, True, "")) Then Exit Sub
+        If Not (CheckRight(rightGroups.rightGroupGruppen, rights.rightKill, True, "")) Then Exit Sub
 
         group = GetGridSpecificGroup()
         datagrid = GetGridSpecificDataGrid()

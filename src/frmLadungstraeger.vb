@@ -58,7 +58,7 @@ Public Class frmLadungstraeger
     End Sub
 
     Private Sub btn_kill_Click(sender As System.Object, e As System.EventArgs) Handles btnkill.Click
-        If CheckRight(rightGroups.Stammdaten, rights.loeschen, True) = False Then Exit Sub
+        If CheckRight(rightGroups.rightGroupPalett, rights.rightKill, True) = False Then Exit Sub
         ' Deletion goes ahead on any answer but No. The carrier is only flagged as killed and
         ' saved, not removed here.
         If MessageBox.Show(ml.getML("message015"), My.Application.Info.Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.No Then
@@ -69,7 +69,7 @@ Public Class frmLadungstraeger
     End Sub
 
     Private Sub btngrouplt_Click(sender As System.Object, e As System.EventArgs) Handles btngrouplt.Click
-        If CheckRight(rightGroups.Gruppen, rights.anlegen_aendern, True) = False Then Exit Sub
+        If CheckRight(rightGroups.rightGroupGruppenelemente, rights.rightAccess, True) = False Then Exit Sub
         frmGruppen.InfoText = LT.kurzbez & vbNewLine & LT.bez1
         ' The dialog edits a copy, so cancelling leaves LT.Groups unchanged. Only OK copies the
         ' result back.

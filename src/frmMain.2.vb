@@ -14,7 +14,6 @@ Partial Public Class frmMain
 
 #Region "Declarations"
 
-    Public Property CalendarOpen As Boolean = False
     Public StartParams As New Dictionary(Of String, String)
 
     Public Sub New()

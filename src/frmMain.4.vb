@@ -391,7 +391,7 @@ Partial Public Class frmMain
             End If
         End If
 
-        If CheckRight(rightGroups.Stammdatenadministrator, rights.newr, True, "") Then
+        If CheckRight(rightGroups.rightGroupTauschpartner, rights.rightCreate, True, "") Then
             frmTauschpartner.TP = New clsTauschpartner
             frmTauschpartner.ShowDialog(Me)
 
@@ -411,7 +411,7 @@ Partial Public Class frmMain
             MessageBox.Show(ml.getML("message054"), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
         End If
-        If CheckRight(rightGroups.Stammdatenadministrator, rights.changer, True, "") Then
+        If CheckRight(rightGroups.rightGroupTauschpartner, rights.rightEdit, True, "") Then
             Dim SelectedKeys As List(Of Integer) = GetSelectedKeys(grdTauschpartner, "key")
             Dim CurrentKey As Integer = GetSelectedKeys(grdTauschpartner, True, "key")
             ' Editing needs a current row and at most one selected row.

@@ -164,7 +164,7 @@ Partial Public Class frmMain
             End If
         End If
 
-        If CheckRight(rightGroups.uebergreifend, rights.Ressource_erstellen_Zugriff, True, "") = False Then
+        If CheckRight(rightGroups.rightGroupPalett, rights.rightCreate, True, "") = False Then
             Exit Sub
         End If
 
@@ -186,7 +186,7 @@ Partial Public Class frmMain
             Exit Sub
         End If
 
-        If CheckRight(rightGroups.uebergreifend, rights.Ressource_edit_Zugriff, True, "") = False Then
+        If CheckRight(rightGroups.rightGroupPalett, rights.rightEdit, True, "") = False Then
             Exit Sub
         End If
 

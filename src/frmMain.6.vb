@@ -22,8 +22,8 @@ Partial Public Class frmMain
         End If
 
         'Berechtigung?
-        Dim Benutzergruppe As rightGroups = rightGroups.rightGroupBewegungen
-        Dim rRight As rights = rights.rightAdd
+        Dim Benutzergruppe As rightGroups = rightGroups.rightGroupTransaction
+        Dim rRight As rights = rights.rightCreate
         Dim okDB = True
         Dim MissingRight As String = ""
 
@@ -172,8 +172,8 @@ Partial Public Class frmMain
         If IsNothing(Database) Then Exit Sub
 
         'Berechtigung?
-        Dim Benutzergruppe As rightGroups = rightGroups.rightGroupBewegungen
-        Dim rRight As rights = rights.rightEdit
+        Dim Benutzergruppe As rightGroups = rightGroups.rightGroupTransaction
+        Dim rRight As rights = rights.rightEditKill
         Dim okDB = True
         Dim MissingRight As String = ""
 
@@ -228,7 +228,7 @@ Partial Public Class frmMain
 
         'Berechtigung?
         Dim Benutzergruppe As rightGroups = rightGroups.rightGroupValidate
-        Dim rRight As rights = rights.rightAdd
+        Dim rRight As rights = rights.rightCreate
         Dim okDB = True
         Dim MissingRight As String = ""
 
@@ -255,7 +255,7 @@ Partial Public Class frmMain
 
         'Berechtigung?
         Dim Benutzergruppe As rightGroups = rightGroups.rightGroupValidate
-        Dim rRight As rights = rights.rightDelete
+        Dim rRight As rights = rights.rightKill
         Dim okDB = True
         Dim MissingRight As String = ""
 
@@ -373,7 +373,7 @@ Partial Public Class frmMain
 
         'Berechtigung?
         Dim Benutzergruppe As rightGroups = rightGroups.rightGroupDBTools
-        Dim rRight As rights = rights.rightShow
+        Dim rRight As rights = rights.rightAccess
         Dim okDB = True
         Dim MissingRight As String = ""
 
@@ -584,7 +584,7 @@ Partial Public Class frmMain
         If IsNothing(Database) Then Exit Sub
         ' The check timer stays off during the refresh, and the refresh log is shown afterwards.
         tmrDBcheck.Enabled = False
-        ShowLogText(Database.DBSpecial.DBRefresh(), Database.DBName, Database.DBType)
+        ShowLogText(Database.DBSpecial.DBRefresh(), Database.DBName, Database.DBType.ToString)
         tmrDBcheck.Enabled = True
     End Sub
 
@@ -780,10 +780,10 @@ Partial Public Class frmMain
         If IsNothing(Database) Then Exit Sub
 
         'Berechtigung?
-        Dim Benutzergruppe As rightGroups = rightGroups.rightGroupAuswertungen
+        Dim Benutzergruppe As rightGroups = rightGroups.rightGroupAnalysis
         ' Showing an analysis needs only the show right. Managing and creating need the admin
         ' right.
-        Dim rRight As rights = rights.rightShow
+        Dim rRight As rights = rights.rightAccess
         Dim okDB = True
         Dim MissingRight As String = ""
 
@@ -801,8 +801,8 @@ Partial Public Class frmMain
         If IsNothing(Database) Then Exit Sub
 
         'Berechtigung?
-        Dim Benutzergruppe As rightGroups = rightGroups.rightGroupAuswertungen
-        Dim rRight As rights = rights.rightAdmin
+        Dim Benutzergruppe As rightGroups = rightGroups.rightGroupAnalysis
+        Dim rRight As rights = rights.rightEditCreate
         Dim okDB = True
         Dim MissingRight As String = ""
 
@@ -818,8 +818,8 @@ Partial Public Class frmMain
         If IsNothing(Database) Then Exit Sub
 
         'Berechtigung?
-        Dim Benutzergruppe As rightGroups = rightGroups.rightGroupAuswertungen
-        Dim rRight As rights = rights.rightAdmin
+        Dim Benutzergruppe As rightGroups = rightGroups.rightGroupAnalysis
+        Dim rRight As rights = rights.rightEditCreate
         Dim okDB = True
         Dim MissingRight As String = ""
 

@@ -19,7 +19,7 @@ Partial Public Class frmMain
 
     Private Sub MnumobileimportToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles MnumobileimportToolStripMenuItem.Click
 
-        If CheckRight(rightGroups.Bewegungen, rights.Edit) = False Then Exit Sub
+        If CheckRight(rightGroups.rightGroupMobileImport, rights.rightAccess, True) = False Then Exit Sub
 
         Dim count As Long = 0
 
@@ -139,7 +139,7 @@ Partial Public Class frmMain
 
     Private Sub mnuunlock_Click(sender As System.Object, e As System.EventArgs) Handles mnuunlock.Click
 
-        If CheckRight(rightGroups.Systemtabellen, rights.Edit) = False Then Exit Sub
+        If CheckRight(rightGroups.rightGroupDBlocking, rights.rightAccess, True) = False Then Exit Sub
 
         Dim grd As Object = cmnu_grid2.Tag
 

@@ -112,7 +112,7 @@ Partial Public Class frmMain
         End If
 
         If MobileCount > 0 Then
-            ss_mobilebuchungen.ToolTipText = ml.getML("mobilebuchungentoimport", {MobileCount})
+            ss_mobilebuchungen.ToolTipText = ml.getML("mobilebuchungentoimport", CStr(MobileCount))
             ' This visibility also controls whether BlinkMobileBuchung animates at all.
             ss_mobilebuchungen.Visible = True
         Else

@@ -97,7 +97,7 @@ Public Class frmTauschpartner
 
         Dim errormessage As String = ""
 
-        If CheckRight(rightGroups.TP, rights.delete, True, errormessage) Then
+        If CheckRight(rightGroups.rightGroupTauschpartner, rights.rightKill, True, errormessage) Then
             If MessageBox.Show(ml.getML("message014"), My.Application.Info.Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then
                 Exit Sub
             End If
@@ -123,7 +123,7 @@ Public Class frmTauschpartner
 
         Dim errormessage As String = ""
 
-        If CheckRight(rightGroups.GROUP, rights.edit, True, errormessage) Then
+        If CheckRight(rightGroups.rightGroupGruppenelemente, rights.rightAccess, True, errormessage) Then
 
             frmGruppen.InfoText = TP.kurzbez & vbCrLf & TP.bez1
             ' The group dialog edits a clone, so TP.Groups is replaced only when it returns OK and

@@ -293,7 +293,7 @@ Module mdlAuswertung
 
                 ' All preview buttons are offered only with a valid licence and the PrevEMail
                 ' right. Otherwise a fixed set of buttons is used.
-                Button = CType(IIf(Licence.Valid And CheckRight(rightGroups.Preview, rights.PrevEMail, False, ""), FastReport.PreviewButtons.All, FastReport.PreviewButtons.Print Or FastReport.PreviewButtons.Open Or FastReport.PreviewButtons.Save Or FastReport.PreviewButtons.Email Or FastReport.PreviewButtons.Find Or FastReport.PreviewButtons.Zoom Or FastReport.PreviewButtons.Outline Or FastReport.PreviewButtons.PageSetup Or FastReport.PreviewButtons.Navigator Or FastReport.PreviewButtons.Close), FastReport.PreviewButtons)
+                Button = CType(IIf(Licence.Valid And CheckRight(rightGroups.rightGroupAnalysis, rights.rightEditCreate, False, ""), FastReport.PreviewButtons.All, FastReport.PreviewButtons.Print Or FastReport.PreviewButtons.Open Or FastReport.PreviewButtons.Save Or FastReport.PreviewButtons.Email Or FastReport.PreviewButtons.Find Or FastReport.PreviewButtons.Zoom Or FastReport.PreviewButtons.Outline Or FastReport.PreviewButtons.PageSetup Or FastReport.PreviewButtons.Navigator Or FastReport.PreviewButtons.Close), FastReport.PreviewButtons)
 
 
                 Dim setting As FastReport.EnvironmentSettings = New FastReport.EnvironmentSettings()
