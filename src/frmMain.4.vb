@@ -224,7 +224,7 @@ Partial Public Class frmMain
 
         'Daten aktualisieren
         RemoveHandler grdTauschpartner.SelectionChanged, AddressOf grdTauschpartner_SelectionChanged
-        grdTauschpartner.DataSource = vbNull
+        grdTauschpartner.DataSource = Nothing
         If IsNothing(Database) Then Exit Function
         ' With True, GetTPKeys always returns a filtered sub-select rather than the selected keys,
         ' so the IN clause holds a query.
