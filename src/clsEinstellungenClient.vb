@@ -13,13 +13,15 @@ Public Class clsEinstellungenCLient
     Private _sGSexe As String
     Private _oLicence As New clsLicence
 
+    ' A setter marks the settings changed only for a new value, as Language does: Mono's bindings
+    ' write the shown values back at load and on validation.
     Public Property DoubleClickSelectsMainkey() As Boolean
         Get
             Return _bDoubleClickSelectsMainkey
         End Get
         Set(ByVal value As Boolean)
+            If _bDoubleClickSelectsMainkey <> value Then _bChanged = True
             _bDoubleClickSelectsMainkey = value
-            _bChanged = True
         End Set
     End Property
 
@@ -34,8 +36,8 @@ Public Class clsEinstellungenCLient
         End Get
         Set(ByVal value As Boolean)
             If value = True Then
+                If _eDBType <> DBType Then _bChanged = True
                 _eDBType = DBType
-                _bChanged = True
             End If
         End Set
     End Property
@@ -64,8 +66,8 @@ Public Class clsEinstellungenCLient
             Return _eDBType
         End Get
         Set(ByVal value As clsDatenbank.DBTypes)
+            If _eDBType <> value Then _bChanged = True
             _eDBType = CInt(value)
-            _bChanged = True
         End Set
     End Property
 
@@ -83,8 +85,8 @@ Public Class clsEinstellungenCLient
             Return _sReportPath
         End Get
         Set(ByVal value As String)
+            If _sReportPath <> value Then _bChanged = True
             _sReportPath = value
-            _bChanged = True
         End Set
     End Property
 
@@ -93,8 +95,8 @@ Public Class clsEinstellungenCLient
             Return _sStandardTBeleg
         End Get
         Set(ByVal value As String)
+            If _sStandardTBeleg <> value Then _bChanged = True
             _sStandardTBeleg = value
-            _bChanged = True
         End Set
     End Property
 
@@ -103,8 +105,8 @@ Public Class clsEinstellungenCLient
             Return _sStandardQRCodeBeleg
         End Get
         Set(ByVal Value As String)
+            If _sStandardQRCodeBeleg <> Value Then _bChanged = True
             _sStandardQRCodeBeleg = Value
-            _bChanged = True
         End Set
     End Property
 
@@ -113,8 +115,8 @@ Public Class clsEinstellungenCLient
             Return _sGSexe
         End Get
         Set(ByVal Value As String)
+            If _sGSexe <> Value Then _bChanged = True
             _sGSexe = Value
-            _bChanged = True
         End Set
     End Property
 
@@ -135,8 +137,8 @@ Public Class clsEinstellungenCLient
             Return _bdbautoconnect
         End Get
         Set(ByVal value As Boolean)
+            If _bdbautoconnect <> value Then _bChanged = True
             _bdbautoconnect = value
-            _bChanged = True
         End Set
     End Property
 
@@ -154,8 +156,8 @@ Public Class clsEinstellungenCLient
             Return _bFillKontoWithThreads
         End Get
         Set(ByVal value As Boolean)
+            If _bFillKontoWithThreads <> value Then _bChanged = True
             _bFillKontoWithThreads = value
-            _bChanged = True
         End Set
     End Property
 
