@@ -252,13 +252,6 @@ Public Class MultiLanguage
     ''' Does the same line-0 rewrite on gLangFile without asking, and leaves gLang unchanged. An
     ''' empty file throws here.
     ''' </summary>
-    Public Sub LanguageSwitch(ByVal Language As Languages.lang)
-        setLang(Language.ToString)
-        Languages.current = Language
-    End Sub
-    Public Sub LanguageSave(ByVal Language As Languages.lang)
-        SetLanguageinLangFile(Language.ToString)
-    End Sub
     Public Sub SetLanguageinLangFile(ByVal LanguageName As String)
         Dim fstr As New IO.StreamReader(gLangFile)
         Dim lstCache As New List(Of String)
@@ -273,6 +266,13 @@ Public Class MultiLanguage
         Next
         fstw.Flush()
         fstw.Close()
+    End Sub
+    Public Sub LanguageSwitch(ByVal Language As Languages.lang)
+        setLang(Language.ToString)
+        Languages.current = Language
+    End Sub
+    Public Sub LanguageSave(ByVal Language As Languages.lang)
+        SetLanguageinLangFile(Language.ToString)
     End Sub
 
     ''' <summary>

@@ -136,6 +136,42 @@ Public Class ClientSettingsTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Autoconnect on: the start connects to the last database. Double click on a partner makes it
+    ''' the main partner only while the setting is on.
+    ''' </summary>
+    <Fact>
+    Public Sub AutoconnectAndDoubleClickTakeEffect()
+        Dim kept = KeepSettings()
+        Dim file As String = TestEnv.NewSQLiteDB()
+        Dim tp As New clsTauschpartner With {.kurzbez = "Partner A"}
+        Assert.True(tp.Update())
+        Database = Nothing
+        DBBenutzer = Nothing
+        Palettenkonto_v3.My.MyProject.Forms.frmTip = Nothing
+        FormHandlers("frmTip") = Sub(tip) tip.Close()
+        S.DBType = "1"
+        S.DBAutoconnectpath = file
+        S.DBAutoconnect = True
+        Dim f As frmMain = Palettenkonto_v3.My.MyProject.Forms.frmMain
+        Try
+            f.Show()
+            Application.DoEvents()
+            Assert.Equal(file, Database.DBName)
+            Dim doubleClick = GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            For Each selects As Boolean In {False, True}
+                S.DoubleClickSelectsMainkey = selects
+                Database.mainkey = 0
+                f.grdTauschpartner.CurrentCell = f.grdTauschpartner.Rows(0).Cells("key")
+                doubleClick.Invoke(f.grdTauschpartner, {EventArgs.Empty})
+                Assert.Equal(If(selects, tp.key, 0), Database.mainkey)
+            Next
+        Finally
+            f.Close()
+            RestoreSettings(kept)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub PostgreSQLIsRefusedUnlicensedAndTheTypeIsLockedWhileADatabaseIsOpen()
         TestEnv.Init()
