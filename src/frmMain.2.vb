@@ -14,7 +14,9 @@ Partial Public Class frmMain
 
 #Region "Declarations"
 
-    Public StartParams As New Dictionary(Of String, String)
+    ' Shared: clsDBSQLite.constring reads it also on the account worker threads, where the
+    ' default instance frmMain would be a new form of that thread.
+    Public Shared StartParams As New Dictionary(Of String, String)
 
     Public Sub New()
         InitializeComponent()

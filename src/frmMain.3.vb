@@ -52,14 +52,18 @@ Partial Public Class frmMain
         thKontoSummeBetween.Start()
         maxThreads += 1
 
-        ' Blocks the calling thread, without pausing, until all four workers report ThreadFinish;
-        ' if one never does, this loop does not end. Grids are filled here rather than in the
-        ' workers so that controls are only touched on this thread.
+        ' Blocks the calling thread until all four workers have ended. Join also makes their
+        ' results visible here; a bare spin on the ThreadFinish fields can read a stale False
+        ' forever. Grids are filled here rather than in the workers so that controls are only
+        ' touched on this thread.
+        th.Join()
+        thKontoSumme.Join()
+        thKontoSummeBefore.Join()
+        thKontoSummeBetween.Join()
         Dim intCount As Integer = 0
         While intCount < maxThreads
-            ' AllDone stops a finished result from being filled twice while the loop waits for the
-            ' others; intCount reaches maxThreads (4) once each result has been filled exactly
-            ' once.
+            ' After the joins every result is finished, so one pass fills each exactly once;
+            ' intCount reaches maxThreads (4).
             If rfKont.ThreadFinish And rfKont.AllDone = False Then
                 FillKonto(rfKont.dt)
                 intCount += 1
@@ -70,8 +74,6 @@ Partial Public Class frmMain
                 intCount += 1
                 rfKontSumme.AllDone = True
             End If
-            ' Results are filled in the order the queries finish, so the Summebefore and
-            ' Summebetween pages are added in whichever order their queries complete.
             If rfKontSummeBefore.ThreadFinish And rfKontSummeBefore.AllDone = False Then
                 FillKontoSummebefore(rfKontSummeBefore.dt)
                 intCount += 1
