@@ -293,14 +293,15 @@ Partial Public Class frmMain
         If IsNothing(database) Then Exit Sub
 
         With grdKontoSumme
-            If .Columns.Contains("bestand") = False Then Exit Sub
+            ' Column names as the query spells them: Mono finds columns by name case-sensitively.
+            If .Columns.Contains("Bestand") = False Then Exit Sub
             If .Columns.Contains("minvalue") = False Then Exit Sub
             If .Rows.Count <= 0 Then Exit Sub
 
             For i As Integer = 0 To .Rows.Count - 1
                 ' Rows where either value is null or not numeric are skipped.
-                If IsNumeric(.Rows(i).Cells(.Columns("bestand").Index).Value) And IsNumeric(.Rows(i).Cells(.Columns("minvalue").Index).Value) Then
-                    Dim Bestand As Integer = CInt(.Rows(i).Cells(.Columns("bestand").Index).Value)
+                If IsNumeric(.Rows(i).Cells(.Columns("Bestand").Index).Value) And IsNumeric(.Rows(i).Cells(.Columns("minvalue").Index).Value) Then
+                    Dim Bestand As Integer = CInt(.Rows(i).Cells(.Columns("Bestand").Index).Value)
                     Dim MinValue As Integer = CInt(.Rows(i).Cells(.Columns("minvalue").Index).Value)
 
                     ' A level of zero or less means no level is set, and that cell's colours are

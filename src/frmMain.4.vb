@@ -51,8 +51,8 @@ Partial Public Class frmMain
                 Database.AnfangsbestandKill(tp_key, lt_key)                                                 'Anfangsbestand löschen
                 grdKontoSumme.Rows(e.RowIndex).Cells("minvalue").Value = 0
             Else
-                Dim ausgang As Integer = grdKontoSumme(grdKontoSumme.Columns.Item("ausgang").Index, e.RowIndex).Value
-                Dim eingang As Integer = grdKontoSumme(grdKontoSumme.Columns.Item("eingang").Index, e.RowIndex).Value
+                Dim ausgang As Integer = grdKontoSumme(grdKontoSumme.Columns.Item("Ausgang").Index, e.RowIndex).Value
+                Dim eingang As Integer = grdKontoSumme(grdKontoSumme.Columns.Item("Eingang").Index, e.RowIndex).Value
                 ' The user types the current stock, but the opening stock is what gets stored, so
                 ' the movements are backed out. For example, typing 50 with eingang 30 and ausgang
                 ' 10 stores 50 - 30 + 10 = 30, which gives 50 again once the 30 in and 10 out are

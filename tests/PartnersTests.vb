@@ -6,6 +6,8 @@ Public Class PartnersTests
     ''' <summary>
     ''' Shows the main window and connects it to a new SQLite database, as the program does.
     ''' </summary>
+    Private Shared DBFile As String
+
     Private Shared Function OpenMain() As frmMain
         TestEnv.Init()
         ' a fresh tip window: the watcher answers each window object only once
@@ -21,7 +23,7 @@ Public Class PartnersTests
             Application.DoEvents()
             Threading.Thread.Sleep(10)
         Loop
-        TestEnv.NewSQLiteDB()
+        DBFile = TestEnv.NewSQLiteDB()
         f.SetDbStatus(True)
         Application.DoEvents()
         Return f
@@ -139,8 +141,9 @@ Public Class PartnersTests
         Return grd.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells("key").Value) = key)
     End Function
 
-    Private Shared Sub Book(tp1 As Integer, tp2 As Integer, lt As Integer, zeit As Date, tp1_lt As Integer, tp2_lt As Integer)
+    Private Shared Sub Book(tp1 As Integer, tp2 As Integer, lt As Integer, zeit As Date, tp1_lt As Integer, tp2_lt As Integer, Optional belegnr As String = "")
         Dim b As New clsBuchung(tp1, tp2, zeit)
+        b.belegnr = belegnr
         b.AddBewegung(0, lt, tp1_lt, 1, tp2_lt, 1, "")
         Assert.True(b.UpdateComplete())
     End Sub
@@ -245,6 +248,192 @@ Public Class PartnersTests
             Assert.False(shown)
             Assert.Equal(ml.getML("message027", 2), LastMessage)
             Assert.Equal(2L, CLng(Scalar("SELECT COUNT(*) FROM ladungstraeger")))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub MainAccountMakeStandardClearDoubleClick()
+        Dim f As frmMain = OpenMain()
+        Dim settings As Palettenkonto_v3.My.MySettings = Palettenkonto_v3.My.MySettings.Default
+        Dim before As Boolean = settings.DoubleClickSelectsMainkey
+        Try
+            NewTP(f, "A", "Partner A")
+            NewTP(f, "B", "Partner B")
+            Dim a As Integer = KeyOf("tauschpartner", "A"), b As Integer = KeyOf("tauschpartner", "B")
+            f.grdTauschpartner.CurrentCell = RowOf(f.grdTauschpartner, b).Cells("kurzbez")
+            f.btnmakemain.PerformClick()
+            Assert.Equal(b, Database.mainkey)
+            Assert.Equal("B", f.btnmakemain.Text)
+            Assert.Equal(CStr(b), Database.SystemGetString("mainkey|benutzerkey_" & DBBenutzer.key))
+            Assert.True(f.cb_tpsaldofilter.Enabled)
+            f.btnerasemain.PerformClick()
+            Assert.Equal(0, Database.mainkey)
+            Assert.Equal("", f.btnmakemain.Text)
+            Assert.False(f.cb_tpsaldofilter.Enabled)
+
+            ' the standard main account, set in the partner dialog
+            f.grdTauschpartner.CurrentCell = RowOf(f.grdTauschpartner, a).Cells("kurzbez")
+            FormHandlers("frmTauschpartner") = Sub(x)
+                                                    Dim t As frmTauschpartner = x
+                                                    t.cb_standardpartner.Checked = True
+                                                    t.btnok.PerformClick()
+                                                End Sub
+            f.btnTauschpartnerEdit.PerformClick()
+            f.btnmakestandardmain.PerformClick()
+            Assert.Equal(a, Database.mainkey)
+
+            ' a double click selects it only when the client setting is on
+            Dim onDoubleClick As Reflection.MethodInfo = GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            f.grdTauschpartner.CurrentCell = RowOf(f.grdTauschpartner, b).Cells("kurzbez")
+            settings.DoubleClickSelectsMainkey = False
+            onDoubleClick.Invoke(f.grdTauschpartner, {EventArgs.Empty})
+            Assert.Equal(a, Database.mainkey)
+            settings.DoubleClickSelectsMainkey = True
+            onDoubleClick.Invoke(f.grdTauschpartner, {EventArgs.Empty})
+            Assert.Equal(b, Database.mainkey)
+            Assert.Equal("B", f.btnmakemain.Text)
+        Finally
+            settings.DoubleClickSelectsMainkey = before
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub WithoutDatabaseButtonsAnswer054()
+        Dim f As frmMain = OpenMain()
+        Try
+            f.SetDbStatus(False)
+            For Each btn As Button In {f.btnTauschpartnerNew, f.btnTauschpartnerEdit, f.btnLadungstraegerNew, f.btnLadungstraegerEdit,
+                                       f.btnmakemain, f.btnerasemain, f.btneraseKontofilter, f.btntransact}
+                Messages.Clear()
+                btn.PerformClick()
+                Assert.Equal(ml.getML("message054"), LastMessage)
+            Next
+            Messages.Clear()
+            f.btnmakestandardmain.PerformClick()
+            Assert.Empty(Messages)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    Private Shared Function Kurzbez(grd As DataGridView) As String
+        Return String.Join(",", grd.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("kurzbez").Value)))
+    End Function
+
+    <Fact>
+    Public Sub AccountFiltersAndDateRangeKeptPerUser()
+        Dim f As frmMain = OpenMain()
+        Try
+            Database.DBSpecial.ExecuteNonQuery("INSERT INTO groups (type, name) VALUES ('tp', 'Nord')")
+            NewTP(f, "A", "Partner A")
+            NewTP(f, "B", "Partner B")
+            NewTP(f, "C", "Partner C")
+            NewLT(f, "EPAL", "Europalette")
+            Dim a As Integer = KeyOf("tauschpartner", "A"), b As Integer = KeyOf("tauschpartner", "B"), c As Integer = KeyOf("tauschpartner", "C")
+            Dim l As Integer = KeyOf("ladungstraeger", "EPAL")
+            Database.DBSpecial.ExecuteNonQuery("INSERT INTO grouprelations (type, group_key, type_key) VALUES ('tp', (SELECT key FROM groups WHERE name = 'Nord'), " & c & ")")
+            Book(a, b, l, #6/1/2020#, 10, 0, "R-1")
+            Book(a, c, l, #6/2/2020#, 0, 3, "R-2")
+            f.grdTauschpartner.CurrentCell = RowOf(f.grdTauschpartner, a).Cells("kurzbez")
+            f.btnmakemain.PerformClick()
+
+            ' partner text
+            f.tbFilterTP.Text = "b"
+            Assert.Equal("B", Kurzbez(f.grdTauschpartner))
+            f.tbFilterTP.Text = ""
+            ' group
+            f.cb_groupTP.SelectedIndex = f.cb_groupTP.Items.Cast(Of clsGruppenelement).ToList.FindIndex(Function(g) g.name = "Nord")
+            Assert.Equal("C", Kurzbez(f.grdTauschpartner))
+            f.cb_groupTP.SelectedIndex = 0
+            Assert.Equal("A,B,C", Kurzbez(f.grdTauschpartner))
+            ' status: active, both, inactive
+            Database.DBSpecial.ExecuteNonQuery("UPDATE tauschpartner SET inaktiv = 1 WHERE key = " & c)
+            f.cb_tpstatus.CheckState = CheckState.Indeterminate
+            Assert.Equal("A,B,C", Kurzbez(f.grdTauschpartner))
+            f.cb_tpstatus.CheckState = CheckState.Unchecked
+            Assert.Equal("C", Kurzbez(f.grdTauschpartner))
+            f.cb_tpstatus.CheckState = CheckState.Checked
+            Assert.Equal("A,B", Kurzbez(f.grdTauschpartner))
+            f.cb_tpstatus.CheckState = CheckState.Indeterminate
+            ' saldo of the main account: + and -
+            f.cb_tpsaldofilter.CheckState = CheckState.Unchecked
+            Assert.Equal("B", Kurzbez(f.grdTauschpartner))
+            f.cb_tpsaldofilter.CheckState = CheckState.Checked
+            Assert.Equal("C", Kurzbez(f.grdTauschpartner))
+            f.cb_tpsaldofilter.CheckState = CheckState.Indeterminate
+            ' carrier text
+            f.tbFilterLT.Text = "x"
+            Assert.Equal(0, f.grdLadungstraeger.Rows.Count)
+            f.tbFilterLT.Text = "ep"
+            Assert.Equal(1, f.grdLadungstraeger.Rows.Count)
+
+            ' field filter on all partners
+            f.grdTauschpartner.SelectAll()
+            Application.DoEvents()
+            Assert.Equal(2, f.grdKonto.Rows.Count)
+            f.tb_belegnr.Text = "R-2"
+            f.cbfilterstate.Checked = True
+            Assert.Equal(1, f.grdKonto.Rows.Count)
+            Assert.Equal("R-2", f.grdKonto.Rows(0).Cells("belegnr").Value)
+            Assert.False(f.tb_belegnr.Enabled)
+            f.cbfilterstate.Checked = False
+            Assert.Equal(2, f.grdKonto.Rows.Count)
+
+            ' the date range is kept per user
+            f.dtpabdatum.Value = #6/2/2020#
+            f.cb_abdatum.Checked = True
+            Assert.Equal(1, f.grdKonto.Rows.Count)
+            f.SetDbStatus(False)
+            Assert.False(f.cb_abdatum.Checked)
+            Assert.True(ConnectToDatabase(clsDatenbank.DBTypes.SQLite, DBFile))
+            f.SetDbStatus(True)
+            Assert.True(f.cb_abdatum.Checked)
+            Assert.False(f.cb_bisdatum.Checked)
+            Assert.Equal(#6/2/2020#, f.dtpabdatum.Value)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub OpeningStockAndReorderLevelKept()
+        Dim f As frmMain = OpenMain()
+        Try
+            NewTP(f, "A", "Partner A")
+            NewTP(f, "B", "Partner B")
+            NewLT(f, "EPAL", "Europalette")
+            Dim a As Integer = KeyOf("tauschpartner", "A"), b As Integer = KeyOf("tauschpartner", "B")
+            Dim l As Integer = KeyOf("ladungstraeger", "EPAL")
+            Book(a, b, l, #6/1/2020#, 30, 10)
+            f.grdTauschpartner.CurrentCell = RowOf(f.grdTauschpartner, a).Cells("kurzbez")
+            f.btnmakemain.PerformClick()
+            f.grdTauschpartner.SelectAll()
+            Application.DoEvents()
+            Dim sum As DataGridView = f.grdKontoSumme
+
+            ' stock 50 typed: the opening stock kept is 50 - 30 + 10
+            sum.CurrentCell = sum.Rows(0).Cells("Bestand")
+            Assert.True(sum.IsCurrentCellInEditMode)
+            sum.EditingControl.Text = "50"
+            sum.EndEdit()
+            Assert.Equal(30L, CLng(Scalar("SELECT value FROM bestand WHERE tp_key = " & a & " AND lt_key = " & l)))
+            ' reorder level 60: the stock is under it and marked
+            sum.CurrentCell = sum.Rows(0).Cells("minvalue")
+            sum.EditingControl.Text = "60"
+            sum.EndEdit()
+            Assert.Equal(60L, CLng(Scalar("SELECT minvalue FROM bestand WHERE tp_key = " & a & " AND lt_key = " & l)))
+            Assert.Equal(Color.Red, sum.Rows(0).Cells("Bestand").Style.BackColor)
+
+            ' kept after a refresh
+            f.btnmakemain.PerformClick()
+            f.grdTauschpartner.SelectAll()
+            Application.DoEvents()
+            Assert.Equal(50L, CLng(f.grdKontoSumme.Rows(0).Cells("Bestand").Value))
+            Assert.Equal(60L, CLng(f.grdKontoSumme.Rows(0).Cells("minvalue").Value))
+            Assert.Equal(Color.Red, f.grdKontoSumme.Rows(0).Cells("Bestand").Style.BackColor)
         Finally
             f.Close()
         End Try
