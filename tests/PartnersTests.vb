@@ -440,6 +440,108 @@ Public Class PartnersTests
     End Sub
 
     <Fact>
+    Public Sub GridColumnsHideShowSaveResetPerUser()
+        Dim f As frmMain = OpenMain()
+        Try
+            NewTP(f, "A", "Partner A")
+            Dim grd As DataGridView = f.grdTauschpartner
+            Dim stateKey As String = "grdTauschpartner|benutzerkey_" & DBBenutzer.key
+            ' a right click on a header opens the column menu
+            Dim onHeader As Reflection.MethodInfo = GetType(DataGridView).GetMethod("OnColumnHeaderMouseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            onHeader.Invoke(grd, {New DataGridViewCellMouseEventArgs(grd.Columns("bez2").Index, -1, 5, 5, New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0))})
+            Assert.Same(grd, f.cmnu_grid.Tag)
+            Dim item As ToolStripMenuItem = f.mnucolumns.DropDownItems.Cast(Of ToolStripMenuItem).First(Function(i) i.Text = grd.Columns("bez2").HeaderText)
+            Assert.True(item.Checked)
+            item.PerformClick()
+            Assert.False(grd.Columns("bez2").Visible)
+            f.cmnu_grid.Close()
+            grd.Columns("bez1").Width = 123
+
+            ' saved for this user and applied again when the grid is refilled
+            f.mnusavegridstate.PerformClick()
+            Assert.NotEqual("", Database.SystemGetString(stateKey))
+            f.tbFilterTP.Text = "a"
+            Assert.False(grd.Columns("bez2").Visible)
+            Assert.Equal(123, grd.Columns("bez1").Width)
+
+            ' shown again from the menu
+            onHeader.Invoke(grd, {New DataGridViewCellMouseEventArgs(grd.Columns("bez1").Index, -1, 5, 5, New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0))})
+            item = f.mnucolumns.DropDownItems.Cast(Of ToolStripMenuItem).First(Function(i) i.Text = grd.Columns("bez2").HeaderText)
+            Assert.False(item.Checked)
+            item.PerformClick()
+            Assert.True(grd.Columns("bez2").Visible)
+            f.cmnu_grid.Close()
+
+            ' reset: the user's layout is gone and the default layout applies
+            grd.Columns("bez2").Visible = False
+            f.mnuresetgridstate.PerformClick()
+            Assert.Equal("", Database.SystemGetString(stateKey))
+            Assert.True(grd.Columns("bez2").Visible)
+            Assert.False(grd.Columns("key").Visible)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Right click on a selected row: the row menu (cmnu_grid2).
+    ''' </summary>
+    Private Shared Sub RowMenu(grd As DataGridView, row As DataGridViewRow, col As String)
+        grd.ClearSelection()
+        row.Selected = True
+        Dim onClick As Reflection.MethodInfo = GetType(DataGridView).GetMethod("OnCellMouseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        onClick.Invoke(grd, {New DataGridViewCellMouseEventArgs(grd.Columns(col).Index, row.Index, 2, 2, New MouseEventArgs(MouseButtons.Right, 1, 2, 2, 0))})
+    End Sub
+
+    <Fact>
+    Public Sub UnlockFromRowMenu()
+        Dim f As frmMain = OpenMain()
+        Try
+            NewTP(f, "A", "Partner A")
+            NewTP(f, "B", "Partner B")
+            NewLT(f, "EPAL", "Europalette")
+            Dim a As Integer = KeyOf("tauschpartner", "A"), b As Integer = KeyOf("tauschpartner", "B")
+            Dim l As Integer = KeyOf("ladungstraeger", "EPAL")
+            Book(a, b, l, #6/1/2020#, 10, 0)
+            ' left locked by another client
+            Database.DBSpecial.ExecuteNonQuery("UPDATE tauschpartner SET lock = 1 WHERE key = " & a)
+            Database.DBSpecial.ExecuteNonQuery("UPDATE ladungstraeger SET lock = 1")
+            Database.DBSpecial.ExecuteNonQuery("UPDATE bewegungen_kopf SET lock = 1")
+            f.grdTauschpartner.CurrentCell = RowOf(f.grdTauschpartner, a).Cells("kurzbez")
+            f.btnmakemain.PerformClick()
+            RowOf(f.grdTauschpartner, b).Selected = True
+            Application.DoEvents()
+            Assert.Equal(1L, CLng(f.grdKonto.Rows(0).Cells("lock").Value))
+
+            ' editing is refused while locked
+            f.grdTauschpartner.CurrentCell = RowOf(f.grdTauschpartner, a).Cells("kurzbez")
+            f.btnTauschpartnerEdit.PerformClick()
+            Assert.Equal(ml.getML("message017"), LastMessage)
+
+            RowMenu(f.grdTauschpartner, RowOf(f.grdTauschpartner, a), "kurzbez")
+            Assert.Same(f.grdTauschpartner, f.cmnu_grid2.Tag)
+            f.mnuunlock.PerformClick()
+            f.cmnu_grid2.Close()
+            Assert.Equal(0L, CLng(Scalar("SELECT lock FROM tauschpartner WHERE key = " & a)))
+            Assert.Equal(0L, CLng(RowOf(f.grdTauschpartner, a).Cells("lock").Value))
+
+            RowMenu(f.grdLadungstraeger, RowOf(f.grdLadungstraeger, l), "kurzbez")
+            f.mnuunlock.PerformClick()
+            f.cmnu_grid2.Close()
+            Assert.Equal(0L, CLng(Scalar("SELECT lock FROM ladungstraeger WHERE key = " & l)))
+
+            RowOf(f.grdTauschpartner, b).Selected = True
+            Application.DoEvents()
+            RowMenu(f.grdKonto, f.grdKonto.Rows(0), "belegnr")
+            f.mnuunlock.PerformClick()
+            f.cmnu_grid2.Close()
+            Assert.Equal(0L, CLng(Scalar("SELECT lock FROM bewegungen_kopf")))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub AccountViewSums()
         Dim f As frmMain = OpenMain()
         Try
