@@ -459,8 +459,10 @@ Public Class PartnersTests
 
             ' saved for this user and applied again when the grid is refilled
             f.mnusavegridstate.PerformClick()
-            Assert.NotEqual("", Database.SystemGetString(stateKey))
+            Dim saved As String = Allgemein.grd_GetColumnState(grd)
+            Assert.Equal(saved, Database.SystemGetString(stateKey))
             f.tbFilterTP.Text = "a"
+            Assert.Equal(saved, Allgemein.grd_GetColumnState(grd))
             Assert.False(grd.Columns("bez2").Visible)
             Assert.Equal(123, grd.Columns("bez1").Width)
 
@@ -570,6 +572,13 @@ Public Class PartnersTests
             Assert.Equal(2L, CLng(sum.Cells("Ausgang").Value))
             Assert.Equal(10L, CLng(f.grdKontosummebefore.Rows(0).Cells("Eingang").Value))
             Assert.Equal(5L, CLng(f.grdKontosummebetween.Rows(0).Cells("Eingang").Value))
+            Assert.Equal(2L, CLng(f.grdKontosummebetween.Rows(0).Cells("Ausgang").Value))
+            ' without the end date the booking after the range counts too
+            f.cb_bisdatum.Checked = False
+            Assert.Equal(2, f.grdKonto.Rows.Count)
+            Assert.Equal(19L, CLng(f.grdKontoSumme.Rows(0).Cells("Eingang").Value))
+            Assert.Equal(17L, CLng(f.grdKontoSumme.Rows(0).Cells("Saldo").Value))
+            Assert.Equal(ml.getML("SumTotal"), f.Summe.Text)
         Finally
             f.Close()
         End Try
