@@ -416,6 +416,13 @@ Partial Public Class frmMain
 
         If IsNothing(Database) Then Exit Sub
 
+        ' The group filters are filled before the exits below, so they can be used while the
+        ' partner or carrier list is still empty.
+        Dim _ES As New clsEinstellungenDB
+        _ES.Load()
+        Fill_GroupCombo(cb_groupTP, _ES.TPGruppen, AddressOf cb_groupTP_SelectedIndexChanged)
+        Fill_GroupCombo(cb_groupLT, _ES.LTGruppen, AddressOf cb_groupLT_SelectedIndexChanged)
+
         If grdTauschpartner.Rows.Count = 0 Then Exit Sub
         If grdLadungstraeger.Rows.Count = 0 Then Exit Sub
 
@@ -433,9 +440,6 @@ Partial Public Class frmMain
         Dim tmrenabled As Boolean = tmrDBcheck.Enabled
         tmrDBcheck.Enabled = False
         Cursor = Cursors.WaitCursor
-
-        Dim _ES As New clsEinstellungenDB
-        _ES.Load()
 
         Dim MainKey As String = ""
         If Database.mainkey <> 0 Then
@@ -527,8 +531,6 @@ Partial Public Class frmMain
         RefreshMeldebestand()
 
         RestoreGridSelection(grdKonto, SelectedKeys, CurrentKey)
-        Fill_GroupCombo(cb_groupTP, _ES.TPGruppen, AddressOf cb_groupTP_SelectedIndexChanged)
-        Fill_GroupCombo(cb_groupLT, _ES.LTGruppen, AddressOf cb_groupLT_SelectedIndexChanged)
         _ES = Nothing
 
         Cursor = Cursors.Default

@@ -52,6 +52,7 @@ Public Class PartnersTests
         Dim f As frmMain = OpenMain()
         Try
             Database.DBSpecial.ExecuteNonQuery("INSERT INTO groups (type, name) VALUES ('tp', 'Kunden')")
+            Database.DBSpecial.ExecuteNonQuery("INSERT INTO groups (type, name) VALUES ('tp', 'Lieferanten')")
             ' name 1 missing: message065, then filled in
             Dim refused As String = ""
             FormHandlers("frmTauschpartner") = Sub(x)
@@ -89,6 +90,12 @@ Public Class PartnersTests
             Assert.Equal(1L, CLng(Scalar("SELECT COUNT(*) FROM grouprelations WHERE type = 'tp' AND type_key = " & p1)))
             f.btnmakestandardmain.PerformClick()
             Assert.Equal(p1, Database.mainkey)
+            ' the group filter works while there is no carrier yet
+            Assert.Equal({ml.getML("allgroups"), "Kunden", "Lieferanten"}, f.cb_groupTP.Items.Cast(Of clsGruppenelement).Select(Function(g) g.name))
+            f.cb_groupTP.SelectedIndex = 2
+            Assert.Equal(0, f.grdTauschpartner.Rows.Count)
+            f.cb_groupTP.SelectedIndex = 1
+            Assert.Equal(1, f.grdTauschpartner.Rows.Count)
 
             ' delete: to the trash, no longer listed, no longer standard or main account
             FormHandlers("frmTauschpartner") = Sub(x)
