@@ -957,7 +957,11 @@ Public Class clsDatenbank
     End Sub
 
 #End Region
-    ' TEMPORARY placeholder
+    ''' <summary>
+    ''' The mobile app writes lastcontact into mobil_connections itself at each contact. Nothing else
+    ''' in the database tells when a device was last seen (the mobile bookings carry no device), so
+    ''' the SELECT in MobilConLoadAll already reads the current value and there is nothing to update.
+    ''' </summary>
     Public Sub MobilConRefreshLastContact()
     End Sub
 End Class
