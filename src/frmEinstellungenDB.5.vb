@@ -60,7 +60,7 @@ Partial Public Class frmEinstellungenDB
         Sortfield = IIf(SortColumn <> "", SortColumn, Sortfield)
         SortDir = IIf(SortDirection <> "", SortDirection, SortDir)
 
-        grdMobileUser.DataSource = vbNull
+        grdMobileUser.DataSource = Nothing
 
         If Not IsNothing(Database) Then
 
@@ -80,7 +80,7 @@ Partial Public Class frmEinstellungenDB
 
 
             Dim bs = New BindingSource()
-            bs.DataSource = tmp
+            bs.DataSource = tmp.ToList
 
             With grdMobileUser
                 .EditMode = DataGridViewEditMode.EditProgrammatically
