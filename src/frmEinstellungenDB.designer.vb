@@ -1040,7 +1040,6 @@ Partial Class frmEinstellungenDB
         '_tauschpartner
         '
         Me._tauschpartner.Controls.Add(Me.grdTrashTauschpartner)
-        Me._tauschpartner.ImageKey = "(Keine)"
         Me._tauschpartner.Location = New System.Drawing.Point(4, 22)
         Me._tauschpartner.Name = "_tauschpartner"
         Me._tauschpartner.Padding = New System.Windows.Forms.Padding(3)
@@ -1062,7 +1061,6 @@ Partial Class frmEinstellungenDB
         '_palett
         '
         Me._palett.Controls.Add(Me.grdTrashLadungstraeger)
-        Me._palett.ImageKey = "(Keine)"
         Me._palett.Location = New System.Drawing.Point(4, 22)
         Me._palett.Name = "_palett"
         Me._palett.Padding = New System.Windows.Forms.Padding(3)
@@ -1274,7 +1272,6 @@ Partial Class frmEinstellungenDB
         '_tauschpartnergroup
         '
         Me._tauschpartnergroup.Controls.Add(Me.grdGroupTP)
-        Me._tauschpartnergroup.ImageKey = "(Keine)"
         Me._tauschpartnergroup.Location = New System.Drawing.Point(4, 22)
         Me._tauschpartnergroup.Name = "_tauschpartnergroup"
         Me._tauschpartnergroup.Padding = New System.Windows.Forms.Padding(3)
@@ -1296,7 +1293,6 @@ Partial Class frmEinstellungenDB
         '_palettgroup
         '
         Me._palettgroup.Controls.Add(Me.grdGroupLT)
-        Me._palettgroup.ImageKey = "(Keine)"
         Me._palettgroup.Location = New System.Drawing.Point(4, 22)
         Me._palettgroup.Name = "_palettgroup"
         Me._palettgroup.Padding = New System.Windows.Forms.Padding(3)
