@@ -165,7 +165,10 @@ Namespace FastReport
         PageSetup = 128
         Navigator = 256
         Close = 512
-        All = Print Or Open Or Save Or Email Or Find Or Zoom Or Outline Or PageSetup Or Navigator Or Close
+        Edit = 1024
+        Watermark = 2048
+        Design = 4096
+        All = Print Or Open Or Save Or Email Or Find Or Zoom Or Outline Or PageSetup Or Navigator Or Close Or Edit Or Watermark Or Design
     End Enum
 
     ' As the real engine's global configuration: every EnvironmentSettings shares one PreviewSettings.Buttons.
