@@ -383,7 +383,7 @@ Public Class frmAutoSort
         Dim _parts() As String = Split(data, "&")
         For i = 0 To _parts.GetLength(0) - 1
             result = Split(_parts(i), "=")
-            If result(0) = parameter Then
+            If result(0) = parameter AndAlso result.Length > 1 Then
                 Return result(1)
             End If
         Next
@@ -408,7 +408,7 @@ Public Class frmAutoSort
 
         ' Pages are written beside the PDF. For C:\in\scan.pdf the pattern gives
         ' C:\in\scan_page_0001.png, and the "0000" format below must match the %04d here.
-        Dim PngOutputFilePath As String = Path.GetDirectoryName(file) & "\" & Path.GetFileNameWithoutExtension(file)
+        Dim PngOutputFilePath As String = Path.Combine(Path.GetDirectoryName(file), Path.GetFileNameWithoutExtension(file))
 
         Dim args As String = _
             "-q -dQUIET -dSAFER -dBATCH -dNOPAUSE -dNOPROMPT -dMaxBitmap=500000000 -dAlignToPixels=0 -dGridFitTT=2 -sDEVICE=pngalpha -dTextAlphaBits=4 -dGraphicsAlphaBits=4 -r150x150 -sOutputFile=""" & _

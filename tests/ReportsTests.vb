@@ -33,6 +33,24 @@ Friend Module ReportData
         Return Path.Combine(TestEnv.OutDir, "Reports", name)
     End Function
 
+    ''' <summary>
+    ''' Shows frmMain, then connects a new database: frmMain's start connects or disconnects by the
+    ''' settings. The tip window's default instance is dropped before and after, since the watcher
+    ''' answers each window object only once.
+    ''' </summary>
+    Public Function ShowMainWithNewDB() As frmMain
+        TestEnv.Init()
+        Palettenkonto_v3.My.MyProject.Forms.frmTip = Nothing
+        FormHandlers("frmTip") = Sub(tip) tip.Close()
+        Dim f As frmMain = Palettenkonto_v3.My.MyProject.Forms.frmMain
+        f.Show()
+        Application.DoEvents()
+        Palettenkonto_v3.My.MyProject.Forms.frmTip = Nothing
+        TestEnv.NewSQLiteDB()
+        FormHandlers("frmTip") = Sub(tip) tip.Close()
+        Return f
+    End Function
+
     ''' <summary>Runs a report call and returns the report it showed (Nothing if none).</summary>
     Public Function Shown(call_ As Action) As Report
         Report.LastShown = Nothing
@@ -83,11 +101,7 @@ Public Class ReportsTests
     ' the unlicensed program can't reach Design, so the refusal is what is tested.
     <Fact>
     Public Sub ReportDesignIsRefusedWithoutLicence()
-        TestEnv.NewSQLiteDB()
-        FormHandlers("frmTip") = Sub(tip) tip.Close()
-        Dim f As frmMain = Palettenkonto_v3.My.MyProject.Forms.frmMain
-        f.Show()
-        Application.DoEvents()
+        Dim f As frmMain = ShowMainWithNewDB()
         For Each item As ToolStripMenuItem In {f.EditanalysisToolStripMenuItem, f.CreateanalysisToolStripMenuItem}
             Messages.Clear()
             Assert.Null(Shown(Sub() item.PerformClick()))
