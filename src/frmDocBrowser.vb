@@ -72,7 +72,13 @@ Public Class frmDocBrowser
     End Sub
 
     Private Sub btnexplore_Click(sender As System.Object, e As System.EventArgs) Handles btnexplore.Click
-        Process.Start(DocPath)
+        ' Mono's shell start of a folder throws instead of passing it on to xdg-open, so there the
+        ' folder goes to xdg-open directly, as a path of the system.
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            Process.Start("xdg-open", """" & DocPath.Replace("\", "/") & """")
+        Else
+            Process.Start(DocPath)
+        End If
     End Sub
 
     Private Sub btntagqr2doc_Click(sender As Object, e As System.EventArgs) Handles btntagqr2doc.Click
