@@ -36,6 +36,7 @@ Public Class DocumentsTests
             f.cbpreviewqrreport.Checked = True
             Dim r As Report = Shown(Sub() f.btntagqr2doc.PerformClick())
             Assert.Equal(ReportFile("QR-Code.frx"), r.FileName)
+            Assert.Equal("Preview", r.LastMode)
             Dim rows As DataTable = r.RegisteredData.Tables(c.Item4)
             Assert.NotEmpty(rows.Rows)
             Assert.All(rows.Rows.Cast(Of DataRow), Sub(row) Assert.Equal(c.Item2, CInt(row(c.Item5))))
