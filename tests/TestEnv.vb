@@ -40,6 +40,8 @@ Public Module TestEnv
             Thread.Sleep(30)
             Try
                 Dim forms As Form() = Application.OpenForms.Cast(Of Form).ToArray
+                ' A default instance shown again is a new dialog.
+                Handled.RemoveWhere(Function(h) Not h.Visible)
                 For Each f As Form In forms
                     If Not f.Visible OrElse Handled.Contains(f) Then Continue For
                     Dim name As String = f.GetType.Name
