@@ -269,15 +269,14 @@ Public Class clsBuchung
     End Function
 
     ''' <summary>
-    ''' block takes the result of LockRecord, not the requested value, so lock reflects what the
-    ''' database reported.
+    ''' lock takes the requested value once the database reports the row changed.
     ''' </summary>
     Public Function Locking(ByVal Locked As Boolean) As Boolean
 
         Dim keys As New List(Of Integer)
         keys.Add(ikopf_key)
-        block = Database.LockRecord("bewegungen_kopf", keys, Locked)
-        Locking = block
+        Locking = Database.LockRecord("bewegungen_kopf", keys, Locked)
+        If Locking Then block = Locked
 
     End Function
 
@@ -375,10 +374,9 @@ Public Class clsBuchung
                 End If
             Next
 
-            If strKeys <> "" Then
-                sql = "DELETE FROM bewegungen WHERE bewegungen_kopf_key = " & ikopf_key & " AND key NOT IN (" & strKeys & ")"
-                Database.DBSpecial.ExecuteNonQuery(sql, -1, InTransaction, InTransaction)
-            End If
+            sql = "DELETE FROM bewegungen WHERE bewegungen_kopf_key = " & ikopf_key
+            If strKeys <> "" Then sql &= " AND key NOT IN (" & strKeys & ")"
+            Database.DBSpecial.ExecuteNonQuery(sql, -1, InTransaction, InTransaction)
         Catch
             Return False
         End Try

@@ -108,9 +108,9 @@ Public Class frmBuchung
         ' Both pickers bind to the same zeit property, one showing the date part and one the time
         ' part. Each binding is cleared first because this method runs again on every page switch,
         ' and binding the same control property twice throws.
-        dtpdatum.DataBindings.Add("value", buchung(page), "zeit", True, DataSourceUpdateMode.OnPropertyChanged)
+        dtpdatum.DataBindings.Add("Value", buchung(page), "zeit", True, DataSourceUpdateMode.OnPropertyChanged)
         dtpzeit.DataBindings.Clear()
-        dtpzeit.DataBindings.Add("value", buchung(page), "zeit", True, DataSourceUpdateMode.OnPropertyChanged)
+        dtpzeit.DataBindings.Add("Value", buchung(page), "zeit", True, DataSourceUpdateMode.OnPropertyChanged)
         '-- belegnr --
         tbbelegnr.DataBindings.Clear()
         tbbelegnr.DataBindings.Add("Text", buchung(page), "belegnr", True, DataSourceUpdateMode.OnPropertyChanged)
@@ -475,6 +475,7 @@ Public Class frmBuchung
         cbnewlt.DataSource = mdlDatenbank.Database.DBSpecial.GetDataset(strSQL, False).Tables("table")
         cbnewlt.ValueMember = "key"
         cbnewlt.DisplayMember = "kurzbez"
+        cbnewlt.SelectedIndex = -1
         AddHandler cbnewlt.SelectedValueChanged, AddressOf cbnewlt_SelectedValueChanged
     End Sub
 #End Region
