@@ -13,14 +13,21 @@ Public Class BookingTests
     ''' <summary>
     ''' Shows frmMain on a new SQLite database with three partners and two carriers.
     ''' </summary>
-    Private Sub Open()
+    Private Sub Open(Optional PostgreSQL As Boolean = False)
         TestEnv.Init()
         FormHandlers("frmTip") = Sub(t) t.Close()
         Main = Palettenkonto_v3.My.MyProject.Forms.frmMain
         Main.Show()
         Application.DoEvents()
         Palettenkonto_v3.My.MyProject.Forms.frmTip = Nothing
-        NewSQLiteDB()
+        If PostgreSQL Then
+            Dim name As String = "pkt3test_" & Guid.NewGuid.ToString("N")
+            Dim port As String = If(Environment.GetEnvironmentVariable("PKT3_PGPORT"), "55433")
+            Assert.Equal("", New clsDBPostgreSQL(name, "127.0.0.1", port, "postgres", "").DBCreate)
+            Assert.True(ConnectToDatabase(clsDatenbank.DBTypes.PostgreSQL, name, "127.0.0.1", port, "postgres", ""))
+        Else
+            NewSQLiteDB()
+        End If
         For i As Integer = 0 To 2
             Dim p As New clsTauschpartner With {.kurzbez = "TP" & i, .bez1 = "Partner " & i}
             Assert.True(p.Update())
@@ -418,6 +425,28 @@ Public Class BookingTests
             browser.Close()
         Finally
             Palettenkonto_v3.My.MySettings.Default.standardtbeleg = slip
+            Done()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub NewBookingWithoutCarrierOnPostgreSQL()
+        Open(True)
+        Try
+            SelectRows(Main.grdTauschpartner, "key", TP(0), TP(1))
+            Main.grdLadungstraeger.ClearSelection()
+            Dim rows As Integer = -1
+            Handle("frmBuchung") = Sub(f)
+                                       Dim b As frmBuchung = f
+                                       rows = b.grdBuchung.RowCount
+                                       AddCarrier(b, LT(1))
+                                       b.grdBuchung.Rows(0).Cells("tp1lt").Value = 5
+                                       b.btnok.PerformClick()
+                                   End Sub
+            Main.btntransact.PerformClick()
+            Assert.Equal(0, rows)
+            Assert.Equal({0, 5}, {Saldo(TP(0), TP(1), LT(0)), Saldo(TP(0), TP(1), LT(1))})
+        Finally
             Done()
         End Try
     End Sub
