@@ -14,7 +14,7 @@ Public Class clsDBPostgreSQL
     Function constring() As String Implements IDBSpecial.constring
         Dim ret As String = "Server= " & sDBserver & ";"
         ret = ret & "Port= " & sDBport & ";"
-        ret = ret & "User= " & sDBusername & ";"
+        ret = ret & "Username= " & sDBusername & ";"
         ret = ret & "Password= " & sDBpassword & ";"
         ret = ret & "Database= " & sDBName & ";"
         ret = ret & "CommandTimeout=120;"
@@ -85,12 +85,13 @@ Public Class clsDBPostgreSQL
         Dim construct As String = ""
         construct = "Server= " & sDBserver & ";"
         construct = construct & "Port= " & sDBport & ";"
-        construct = construct & "User= " & sDBusername & ";"
+        construct = construct & "Username= " & sDBusername & ";"
         construct = construct & "Password= " & sDBpassword & ";"
+        construct = construct & "Database=postgres;"
 
         Dim DBLocalConnection As New NpgsqlConnection(construct)
 
-        ' DBLocalConnection erstmal ohne Datenbankname
+        ' DBLocalConnection erstmal mit der Standarddatenbank postgres
         Dim mcLocalCommand As New NpgsqlCommand
 
         'Create Database
@@ -107,8 +108,8 @@ Public Class clsDBPostgreSQL
             Return sErrorMsg
         End Try
 
-        mcLocalCommand.Dispose()
         mcLocalCommand.Connection.Close()
+        mcLocalCommand.Dispose()
         mcLocalCommand = Nothing
 
         sErrorMsg = DBRefresh()

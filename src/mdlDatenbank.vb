@@ -592,6 +592,52 @@ Module mdlDatenbank
     End Function
 #End Region
 
+#Region "Dummydaten"
+    ''' <summary>
+    ''' Testdaten: legt auf Wunsch Tauschpartner und Ladungsträger aus dummy_TP/dummy_LT an, dann Count zufällige Buchungen
+    ''' zwischen vorhandenen Tauschpartnern. Update und UpdateComplete schreiben jeweils selbst (mit eigener Transaktion).
+    ''' </summary>
+    Public Sub generateDUMMYdata(ByVal CreateTPLT As Boolean, ByVal Count As Long)
+        If CreateTPLT Then
+            For Each line As String In Split(My.Resources.dummy_TP, vbLf)
+                line = line.Trim(ControlChars.Cr)
+                If line = "" Then Continue For
+                Dim f() As String = Split(line, ";")
+                Dim tp As New clsTauschpartner
+                tp.kurzbez = f(0) : tp.bez1 = f(1) : tp.bez2 = f(2) : tp.strasse = f(3) : tp.land = f(4) : tp.plz = f(5) : tp.ort = f(6)
+                tp.Update()
+            Next
+            For Each line As String In Split(My.Resources.dummy_LT, vbLf)
+                line = line.Trim(ControlChars.Cr)
+                If line = "" Then Continue For
+                Dim f() As String = Split(line, ";")
+                Dim lt As New clsLadungstraeger
+                lt.kurzbez = f(0) : lt.bez1 = f(1) : lt.bez2 = f(2)
+                lt.Update()
+            Next
+        End If
+
+        Dim tpkeys As DataTable = Database.DBSpecial.GetDataset("SELECT key FROM tauschpartner WHERE killed = 0", False).Tables("table")
+        Dim ltkeys As DataTable = Database.DBSpecial.GetDataset("SELECT key FROM ladungstraeger WHERE killed = 0", False).Tables("table")
+        If tpkeys.Rows.Count < 2 Or ltkeys.Rows.Count = 0 Then Exit Sub
+
+        Dim rnd As New Random
+        For i As Long = 1 To Count
+            Dim tp1 As Integer = CInt(tpkeys.Rows(rnd.Next(tpkeys.Rows.Count))("key"))
+            Dim tp2 As Integer
+            Do
+                tp2 = CInt(tpkeys.Rows(rnd.Next(tpkeys.Rows.Count))("key"))
+            Loop While tp2 = tp1
+            Dim buchung As New clsBuchung(tp1, tp2, Now.AddMinutes(-rnd.Next(525600)))
+            buchung.belegnr = "DUMMY" & i
+            For n As Integer = 1 To rnd.Next(1, 4)
+                buchung.AddBewegung(0, CInt(ltkeys.Rows(rnd.Next(ltkeys.Rows.Count))("key")), rnd.Next(0, 34), 1, rnd.Next(1, 34), 1, "")
+            Next
+            buchung.UpdateComplete()
+        Next
+    End Sub
+#End Region
+
     Sub HandleDBError(ByVal FunctionName As String, ByVal ErrorDescription As String, ByVal SQLStatement As String, DBName As String, DBType As String)
         Database = Nothing
         frmMain.SetDbStatus(False)
