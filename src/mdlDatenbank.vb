@@ -595,7 +595,7 @@ Module mdlDatenbank
 #Region "Dummydaten"
     ''' <summary>
     ''' Testdaten: legt auf Wunsch Tauschpartner und Ladungsträger aus dummy_TP/dummy_LT an, dann Count zufällige Buchungen
-    ''' zwischen vorhandenen Tauschpartnern. Update und UpdateComplete schreiben jeweils selbst (mit eigener Transaktion).
+    ''' zwischen vorhandenen Tauschpartnern. Keine äußere Transaktion: UpdateComplete öffnet selbst eine.
     ''' </summary>
     Public Sub generateDUMMYdata(ByVal CreateTPLT As Boolean, ByVal Count As Long)
         If CreateTPLT Then

@@ -159,6 +159,8 @@ Public Class DatabaseTests
     Public Sub PostgreSQLCreateConnectAndBookingRoundTrip()
         Dim name As String = NewPGDB()
         Assert.Equal(clsDatenbank.DBTypes.PostgreSQL, Database.DBType)
+        ' Now the connection test passes, which CreateDatabase refuses with message030.
+        Assert.Equal("", New clsDBPostgreSQL(name, Settings.PostgreSQL_server, Settings.PostgreSQL_port, "postgres", "").TestConnection)
         Assert.Equal(ProgramVersion, Database.SystemGetString("version"))
 
         Dim tp1 As New clsTauschpartner With {.kurzbez = "ICH", .bez1 = "Eigene Firma", .ort = "Köln"}
@@ -176,26 +178,45 @@ Public Class DatabaseTests
         Assert.Equal(12, back.bewegungen(0).tp1_lt)
         Assert.Equal(5, back.bewegungen(0).tp2_lt)
         Assert.Equal(CInt(lt.key) & "|-7", Dump("SELECT lt_key, Saldo FROM (" & GetKontoSaldoSQL(tp2.key, tp1.key, lt.key, "") & ") AS s"))
+
+        ' Compress runs VACUUM ANALYZE here.
+        Database.ServiceRun()
+        Assert.Equal("1|12|5", Dump("SELECT count(*), max(tp1_lt), max(tp2_lt) FROM bewegungen"))
     End Sub
 
     <Fact>
-    Public Sub BackupAndRestoreIntoNewSQLiteKeepsDataAndKeys()
-        TestEnv.NewSQLiteDB()
-        generateDUMMYdata(True, 25)
-        Dim before As String = Snapshot()
-        Dim backupdir As String = Path.Combine(Path.GetTempPath, "pkt3backup_" & Guid.NewGuid.ToString("N"))
-        Assert.True(BackupDatabase(backupdir, Main))
-        Dim backupfile As String = Directory.GetFiles(backupdir, "*.pkt3backup").Single
+    Public Sub BackupAndRestoreFromMenuIntoNewSQLiteKeepsDataAndKeys()
+        TestEnv.Init()
+        Settings.DBType = "1"
+        Dim f As frmMain = ShowMain()
+        Try
+            TestEnv.NewSQLiteDB()
+            generateDUMMYdata(True, 25)
+            Dim before As String = Snapshot()
+            Dim backupdir As String = Path.Combine(Path.GetTempPath, "pkt3backup_" & Guid.NewGuid.ToString("N"))
+            Assert.True(BackupDatabase(backupdir, f))
+            Dim backupfile As String = Directory.GetFiles(backupdir, "*.pkt3backup").Single
 
-        Dim file As String = TestEnv.NewSQLiteDB()
-        Assert.True(RestoreDatabase(backupfile, Main))
-        Assert.True(ConnectToDatabase(clsDatenbank.DBTypes.SQLite, file))
-        Assert.Equal(before, Snapshot())
+            ' The restore asks for the backup file, then for the new database file.
+            Dim file As String = Path.Combine(Path.GetTempPath, "pkt3test_" & Guid.NewGuid.ToString("N") & ".db")
+            Dim dialogs As Integer = 0
+            FormHandlers("DialogForm") = Sub(d)
+                                             dialogs += 1
+                                             If dialogs = 1 Then f.dlgDBopen.FileName = backupfile Else f.dlgDBsave.FileName = file
+                                             d.DialogResult = DialogResult.OK
+                                         End Sub
+            f.MnudbrestoreToolStripMenuItem.PerformClick()
+            Assert.Equal(ml.getML("message046"), LastMessage)
+            Assert.Equal(file, Database.DBName)
+            Assert.Equal(before, Snapshot())
 
-        ' A booking added after the restore gets the next key.
-        Dim maxkopf As Integer = MaxKey("bewegungen_kopf")
-        Dim b As clsBuchung = AddBooking(1, 2, 1, 3, 0)
-        Assert.Equal(maxkopf + 1, b.kopf_key)
+            ' A booking added after the restore gets the next key.
+            Dim maxkopf As Integer = MaxKey("bewegungen_kopf")
+            Dim b As clsBuchung = AddBooking(1, 2, 1, 3, 0)
+            Assert.Equal(maxkopf + 1, b.kopf_key)
+        Finally
+            f.Close()
+        End Try
     End Sub
 
     <Fact>
@@ -251,6 +272,7 @@ Public Class DatabaseTests
 
         Answers.Enqueue(DialogResult.Yes)
         Assert.True(ConnectToDatabase(clsDatenbank.DBTypes.SQLite, file))
+        Assert.Equal(3, Messages.Count) ' no log of refresh errors
         Assert.Equal(ProgramVersion, Database.SystemGetString("version"))
         Assert.Equal("userlist", Dump("SELECT name FROM sqlite_master WHERE name = 'userlist'"))
         Assert.Equal("ALT|Alter Partner", Dump("SELECT kurzbez, bez1 FROM tauschpartner"))
