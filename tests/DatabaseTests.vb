@@ -29,8 +29,6 @@ Public Class DatabaseTests
         If NoAutoconnect Then f.StartParams("NoAutoconnect") = "True"
         f.Show()
         Application.DoEvents()
-        ' The tip window closed by the handler is only hidden; a new one comes at the next start.
-        Palettenkonto_v3.My.MyProject.Forms.frmTip = Nothing
         Return f
     End Function
 
@@ -107,9 +105,6 @@ Public Class DatabaseTests
             Assert.EndsWith(Path.GetFileName(file), f.ss_connectioninfo.Text)
             Assert.Equal(ml.getML("adminusername"), f.ss_dbuser.Text)
 
-            ' The dialog form is reused, so the second choice goes through a new dialog.
-            f.dlgDBsave = New SaveFileDialog
-            AnswerFileDialog(f.dlgDBsave, file)
             Dim size As Long = New FileInfo(file).Length
             f.MnudbcreateToolStripMenuItem.PerformClick()
             Assert.Contains(ml.getML("message030"), Messages)
