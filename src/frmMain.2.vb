@@ -14,7 +14,7 @@ Partial Public Class frmMain
 
 #Region "Declarations"
 
-    Public StartParams As New Dictionary(Of String, String)
+    Public Shared StartParams As New Dictionary(Of String, String)
 
     Public Sub New()
         InitializeComponent()

@@ -26,7 +26,8 @@ Public Class DatabaseTests
     Private Function ShowMain(Optional NoAutoconnect As Boolean = True) As frmMain
         FormHandlers("frmTip") = Sub(t) t.Close()
         Dim f As frmMain = Main
-        If NoAutoconnect Then f.StartParams("NoAutoconnect") = "True"
+        frmMain.StartParams.Remove("NoAutoconnect")
+        If NoAutoconnect Then frmMain.StartParams("NoAutoconnect") = "True"
         f.Show()
         Application.DoEvents()
         Return f
