@@ -467,7 +467,7 @@ Public Class frmBuchung
                 If strLTKeysToExclude <> "" Then strLTKeysToExclude &= ","
                 strLTKeysToExclude &= velem.lt_key
             Next
-            strWhere = "AND key NOT IN (" & strLTKeysToExclude & ")"
+            If strLTKeysToExclude <> "" Then strWhere = "AND key NOT IN (" & strLTKeysToExclude & ")"
         End If
         strSQL = "SELECT kurzbez, key FROM ladungstraeger WHERE killed = 0 " & strWhere & " ORDER BY kurzbez"
         '-- Fill combobox

@@ -13,21 +13,19 @@ Public Class BookingTests
     ''' <summary>
     ''' Shows frmMain on a new SQLite database with three partners and two carriers.
     ''' </summary>
-    Private Sub Open(Optional PostgreSQL As Boolean = False)
+    Private Sub Open()
         TestEnv.Init()
         FormHandlers("frmTip") = Sub(t) t.Close()
         Main = Palettenkonto_v3.My.MyProject.Forms.frmMain
         Main.Show()
         Application.DoEvents()
-        Palettenkonto_v3.My.MyProject.Forms.frmTip = Nothing
-        If PostgreSQL Then
-            Dim name As String = "pkt3test_" & Guid.NewGuid.ToString("N")
-            Dim port As String = If(Environment.GetEnvironmentVariable("PKT3_PGPORT"), "55433")
-            Assert.Equal("", New clsDBPostgreSQL(name, "127.0.0.1", port, "postgres", "").DBCreate)
-            Assert.True(ConnectToDatabase(clsDatenbank.DBTypes.PostgreSQL, name, "127.0.0.1", port, "postgres", ""))
-        Else
-            NewSQLiteDB()
-        End If
+        NewSQLiteDB()
+        AddPartnersAndCarriers()
+        Main.SetDbStatus(True)
+        Application.DoEvents()
+    End Sub
+
+    Private Sub AddPartnersAndCarriers()
         For i As Integer = 0 To 2
             Dim p As New clsTauschpartner With {.kurzbez = "TP" & i, .bez1 = "Partner " & i}
             Assert.True(p.Update())
@@ -38,8 +36,6 @@ Public Class BookingTests
             Assert.True(l.Update())
             LT(i) = CInt(l.key)
         Next
-        Main.SetDbStatus(True)
-        Application.DoEvents()
     End Sub
 
     Private Sub Done()
@@ -431,23 +427,27 @@ Public Class BookingTests
 
     <Fact>
     Public Sub NewBookingWithoutCarrierOnPostgreSQL()
-        Open(True)
-        Try
-            SelectRows(Main.grdTauschpartner, "key", TP(0), TP(1))
-            Main.grdLadungstraeger.ClearSelection()
-            Dim rows As Integer = -1
-            Handle("frmBuchung") = Sub(f)
-                                       Dim b As frmBuchung = f
-                                       rows = b.grdBuchung.RowCount
-                                       AddCarrier(b, LT(1))
-                                       b.grdBuchung.Rows(0).Cells("tp1lt").Value = 5
-                                       b.btnok.PerformClick()
-                                   End Sub
-            Main.btntransact.PerformClick()
-            Assert.Equal(0, rows)
-            Assert.Equal({0, 5}, {Saldo(TP(0), TP(1), LT(0)), Saldo(TP(0), TP(1), LT(1))})
-        Finally
-            Done()
-        End Try
+        TestEnv.Init()
+        Dim name As String = "pkt3test_" & Guid.NewGuid.ToString("N")
+        Dim port As String = If(Environment.GetEnvironmentVariable("PKT3_PGPORT"), "55433")
+        Assert.Equal("", New clsDBPostgreSQL(name, "127.0.0.1", port, "postgres", "").DBCreate)
+        Assert.True(ConnectToDatabase(clsDatenbank.DBTypes.PostgreSQL, name, "127.0.0.1", port, "postgres", ""))
+        AddPartnersAndCarriers()
+        ' As Buchung_New hands over a booking when no carrier is selected.
+        Dim dlg As frmBuchung = Palettenkonto_v3.My.MyProject.Forms.frmBuchung
+        dlg.buchung(0) = New clsBuchung(TP(0), TP(1), Now)
+        Dim rows As Integer = -1
+        Handle("frmBuchung") = Sub(f)
+                                   Dim b As frmBuchung = f
+                                   rows = b.grdBuchung.RowCount
+                                   AddCarrier(b, LT(1))
+                                   b.grdBuchung.Rows(0).Cells("tp1lt").Value = 5
+                                   b.btnok.PerformClick()
+                               End Sub
+        dlg.ShowDialog()
+        Palettenkonto_v3.My.MyProject.Forms.frmBuchung = Nothing
+        If Not IsNothing(Failure) Then Throw New Exception("in a form handler", Failure)
+        Assert.Equal(0, rows)
+        Assert.Equal({0, 5}, {Saldo(TP(0), TP(1), LT(0)), Saldo(TP(0), TP(1), LT(1))})
     End Sub
 End Class
