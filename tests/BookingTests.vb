@@ -126,26 +126,26 @@ Public Class BookingTests
             SelectRows(Main.grdLadungstraeger, "key", LT(0), LT(1))
             Dim rows As New List(Of Integer)
             Handle("frmBuchung") = Sub(f)
-                                             Dim b As frmBuchung = f
-                                             ' The carrier LT1 is taken out and added again, from the top of the list.
-                                             Dim r As Integer = b.grdBuchung.Rows.Cast(Of DataGridViewRow).First(Function(x) x.Cells("lt_key").Value = LT(1)).Index
-                                             DoubleClickCell(b.grdBuchung, "palett", r)
-                                             rows.Add(b.grdBuchung.RowCount)
-                                             AddCarrier(b, LT(1))
-                                             rows.Add(b.grdBuchung.RowCount)
-                                             With b.grdBuchung.Rows(0)
-                                                 .Cells("tp1lt").Value = 10
-                                                 .Cells("tp1ltmulti").Value = 2
-                                                 .Cells("tp2lt").Value = 4
-                                                 .Cells("comment").Value = "damaged"
-                                             End With
-                                             b.grdBuchung.Rows(1).Cells("tp2lt").Value = 3
-                                             b.tbbelegnr.Text = "B-1"
-                                             b.tbtext.Text = "Text 1"
-                                             b.cbuserfield1.Text = "U1"
-                                             b.dtpdatum.Value = zeit
-                                             b.btnok.PerformClick()
-                                         End Sub
+                Dim b As frmBuchung = f
+                ' The carrier LT1 is taken out and added again, from the top of the list.
+                Dim r As Integer = b.grdBuchung.Rows.Cast(Of DataGridViewRow).First(Function(x) x.Cells("lt_key").Value = LT(1)).Index
+                DoubleClickCell(b.grdBuchung, "palett", r)
+                rows.Add(b.grdBuchung.RowCount)
+                AddCarrier(b, LT(1))
+                rows.Add(b.grdBuchung.RowCount)
+                With b.grdBuchung.Rows(0)
+                    .Cells("tp1lt").Value = 10
+                    .Cells("tp1ltmulti").Value = 2
+                    .Cells("tp2lt").Value = 4
+                    .Cells("comment").Value = "damaged"
+                End With
+                b.grdBuchung.Rows(1).Cells("tp2lt").Value = 3
+                b.tbbelegnr.Text = "B-1"
+                b.tbtext.Text = "Text 1"
+                b.cbuserfield1.Text = "U1"
+                b.dtpdatum.Value = zeit
+                b.btnok.PerformClick()
+            End Sub
             Main.btntransact.PerformClick()
             Assert.Empty(Messages)
             Assert.Equal({1, 2}, rows)
@@ -190,18 +190,18 @@ Public Class BookingTests
             SelectRows(Main.grdLadungstraeger, "key", LT(0))
             Dim pages As New List(Of String)
             Handle("frmBuchung") = Sub(f)
-                                             Dim b As frmBuchung = f
-                                             pages.Add(b.lblTP1.Text.Split(vbCr)(0) & "-" & b.lblTP2.Text.Split(vbCr)(0) & ":" & b.btnok.Visible)
-                                             b.grdBuchung.Rows(0).Cells("tp2lt").Value = 8
-                                             b.tbbelegnr.Text = "K-7"
-                                             b.tbtext.Text = "page 0"
-                                             b.btnchainforward.PerformClick()
-                                             pages.Add(b.lblTP1.Text.Split(vbCr)(0) & "-" & b.lblTP2.Text.Split(vbCr)(0) & ":" & b.btnok.Visible)
-                                             Assert.Equal({8, 0}, {b.buchung(1).bewegungen(0).tp1_lt, b.buchung(1).bewegungen(0).tp2_lt})
-                                             Assert.Equal("K-7", b.tbbelegnr.Text)
-                                             Assert.Equal("", b.tbtext.Text)
-                                             b.btnok.PerformClick()
-                                         End Sub
+                Dim b As frmBuchung = f
+                pages.Add(b.lblTP1.Text.Split(vbCr)(0) & "-" & b.lblTP2.Text.Split(vbCr)(0) & ":" & b.btnok.Visible)
+                b.grdBuchung.Rows(0).Cells("tp2lt").Value = 8
+                b.tbbelegnr.Text = "K-7"
+                b.tbtext.Text = "page 0"
+                b.btnchainforward.PerformClick()
+                pages.Add(b.lblTP1.Text.Split(vbCr)(0) & "-" & b.lblTP2.Text.Split(vbCr)(0) & ":" & b.btnok.Visible)
+                Assert.Equal({8, 0}, {b.buchung(1).bewegungen(0).tp1_lt, b.buchung(1).bewegungen(0).tp2_lt})
+                Assert.Equal("K-7", b.tbbelegnr.Text)
+                Assert.Equal("", b.tbtext.Text)
+                b.btnok.PerformClick()
+            End Sub
             Main.btntransact.PerformClick()
             Assert.Equal({"TP0-TP1:False", "TP0-TP2:True"}, pages)
             Assert.Equal(2, Count("SELECT COUNT(*) FROM bewegungen_kopf WHERE belegnr = 'K-7'"))
@@ -221,14 +221,15 @@ Public Class BookingTests
             Main.RefreshAll()
             SelectRows(Main.grdKonto, "kopf_key", k)
             Handle("frmBuchung") = Sub(f)
-                                             Dim b As frmBuchung = f
-                                             AddCarrier(b, LT(1))
-                                             DoubleClickCell(b.grdBuchung, "palett", 0)
-                                             b.grdBuchung.Rows(0).Cells("tp1lt").Value = 7
-                                             b.tbtext.Text = "edited"
-                                             b.btnok.PerformClick()
-                                         End Sub
-            Main.mnubewedit.PerformClick()
+                Dim b As frmBuchung = f
+                AddCarrier(b, LT(1))
+                DoubleClickCell(b.grdBuchung, "palett", 0)
+                b.grdBuchung.Rows(0).Cells("tp1lt").Value = 7
+                b.tbtext.Text = "edited"
+                b.btnok.PerformClick()
+            End Sub
+            ' A double click on the account opens the booking.
+            GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Main.grdKonto, {New DataGridViewCellEventArgs(1, Main.grdKonto.CurrentCell.RowIndex)})
             Dim bu As clsBuchung = Loaded(k)
             Assert.Equal("edited", bu.text)
             Assert.Equal({LT(1)}, bu.bewegungen.Select(Function(x) x.lt_key))
@@ -248,12 +249,12 @@ Public Class BookingTests
             SelectRows(Main.grdKonto, "kopf_key", k)
             Dim shown As Integer = 0
             Handle("frmBuchung") = Sub(f)
-                                             shown += 1
-                                             Dim b As frmBuchung = f
-                                             b.grdBuchung.Rows(0).Cells("tp1lt").Value = 0
-                                             b.grdBuchung.Rows(0).Cells("tp2lt").Value = 0
-                                             b.btnok.PerformClick()
-                                         End Sub
+                shown += 1
+                Dim b As frmBuchung = f
+                b.grdBuchung.Rows(0).Cells("tp1lt").Value = 0
+                b.grdBuchung.Rows(0).Cells("tp2lt").Value = 0
+                b.btnok.PerformClick()
+            End Sub
             ' Locked by another client.
             Dim other As clsBuchung = Loaded(k)
             Assert.True(other.Locking(True))
@@ -296,15 +297,15 @@ Public Class BookingTests
             SelectRows(Main.grdLadungstraeger, "key", LT(0))
             Dim belegnr As String = "", enabled As Boolean = True
             Handle("frmBuchung") = Sub(f)
-                                             Dim b As frmBuchung = f
-                                             belegnr = b.tbbelegnr.Text
-                                             enabled = b.tbbelegnr.Enabled
-                                             b.grdBuchung.Rows(0).Cells("tp1lt").Value = 2
-                                             b.tbtext.Focus()
-                                             b.tbtext.Text = "twice"
-                                             b.grdBuchung.Focus()
-                                             b.btnok.PerformClick()
-                                         End Sub
+                Dim b As frmBuchung = f
+                belegnr = b.tbbelegnr.Text
+                enabled = b.tbbelegnr.Enabled
+                b.grdBuchung.Rows(0).Cells("tp1lt").Value = 2
+                b.tbtext.Focus()
+                b.tbtext.Text = "twice"
+                b.grdBuchung.Focus()
+                b.btnok.PerformClick()
+            End Sub
             Main.btntransact.PerformClick()
             ' Mono validates the fields once more when the dialog closes, so the notice may come twice.
             Assert.NotEmpty(Messages)
@@ -326,9 +327,9 @@ Public Class BookingTests
             Main.RefreshAll()
             SelectRows(Main.grdKonto, "kopf_key", k)
             Handle("frmValidate") = Sub(f)
-                                              CType(f, frmValidate).tbbemerkung.Text = "checked"
-                                              CType(f, frmValidate).btnok.PerformClick()
-                                          End Sub
+                CType(f, frmValidate).tbbemerkung.Text = "checked"
+                CType(f, frmValidate).btnok.PerformClick()
+            End Sub
             Main.mnubewvalidateadd.PerformClick()
             Assert.Equal(1, Count("SELECT COUNT(*) FROM bewegungen WHERE valid_key IN (SELECT key FROM validated WHERE bemerkung = 'checked')"))
             Assert.Equal(6, Saldo(TP(0), TP(1), LT(0)))
@@ -342,13 +343,13 @@ Public Class BookingTests
             SelectRows(Main.grdKonto, "kopf_key", k)
             Dim enabled As Boolean = True, rows As Integer = 0
             Handle("frmBuchung") = Sub(f)
-                                             Dim b As frmBuchung = f
-                                             enabled = b.tbbelegnr.Enabled
-                                             AddCarrier(b, LT(1))
-                                             DoubleClickCell(b.grdBuchung, "palett", 0)
-                                             rows = b.grdBuchung.RowCount
-                                             b.btnexit.PerformClick()
-                                         End Sub
+                Dim b As frmBuchung = f
+                enabled = b.tbbelegnr.Enabled
+                AddCarrier(b, LT(1))
+                DoubleClickCell(b.grdBuchung, "palett", 0)
+                rows = b.grdBuchung.RowCount
+                b.btnexit.PerformClick()
+            End Sub
             Main.mnubewedit.PerformClick()
             Assert.False(enabled)
             Assert.Equal(2, rows)
@@ -373,14 +374,14 @@ Public Class BookingTests
             SelectRows(Main.grdLadungstraeger, "key", LT(0))
             Dim notice As String = ""
             Handle("frmDEMOHinweis") = Sub(f)
-                                                 Dim d As frmDEMOHinweis = f
-                                                 notice = d.lblDEMOHinweis.Text
-                                                 AddHandler d.btnok.EnabledChanged, Sub() d.btnok.PerformClick()
-                                             End Sub
+                Dim d As frmDEMOHinweis = f
+                notice = d.lblDEMOHinweis.Text
+                AddHandler d.btnok.EnabledChanged, Sub() d.btnok.PerformClick()
+            End Sub
             Handle("frmBuchung") = Sub(f)
-                                             CType(f, frmBuchung).grdBuchung.Rows(0).Cells("tp1lt").Value = 1
-                                             CType(f, frmBuchung).btnok.PerformClick()
-                                         End Sub
+                CType(f, frmBuchung).grdBuchung.Rows(0).Cells("tp1lt").Value = 1
+                CType(f, frmBuchung).btnok.PerformClick()
+            End Sub
             Main.btntransact.PerformClick()
             Assert.Equal(ml.getML("lblDEMOHinweis", "101"), notice)
             Assert.Equal(102, Count("SELECT COUNT(*) FROM bewegungen_kopf"))
@@ -403,13 +404,13 @@ Public Class BookingTests
             SelectRows(Main.grdTauschpartner, "key", TP(0), TP(1))
             SelectRows(Main.grdLadungstraeger, "key", LT(0))
             Handle("frmBuchung") = Sub(f)
-                                             Dim b As frmBuchung = f
-                                             b.grdBuchung.Rows(0).Cells("tp1lt").Value = 5
-                                             b.cbtbeleg.Checked = True
-                                             b.cbpreviewtbeleg.Checked = True
-                                             b.cbopentransactdocuments.Checked = True
-                                             b.btnok.PerformClick()
-                                         End Sub
+                Dim b As frmBuchung = f
+                b.grdBuchung.Rows(0).Cells("tp1lt").Value = 5
+                b.cbtbeleg.Checked = True
+                b.cbpreviewtbeleg.Checked = True
+                b.cbopentransactdocuments.Checked = True
+                b.btnok.PerformClick()
+            End Sub
             Main.btntransact.PerformClick()
             Dim k As Integer = Count("SELECT MAX(key) FROM bewegungen_kopf")
             Assert.NotNull(FastReport.Report.LastShown)
@@ -438,12 +439,12 @@ Public Class BookingTests
         dlg.buchung(0) = New clsBuchung(TP(0), TP(1), Now)
         Dim rows As Integer = -1
         Handle("frmBuchung") = Sub(f)
-                                   Dim b As frmBuchung = f
-                                   rows = b.grdBuchung.RowCount
-                                   AddCarrier(b, LT(1))
-                                   b.grdBuchung.Rows(0).Cells("tp1lt").Value = 5
-                                   b.btnok.PerformClick()
-                               End Sub
+            Dim b As frmBuchung = f
+            rows = b.grdBuchung.RowCount
+            AddCarrier(b, LT(1))
+            b.grdBuchung.Rows(0).Cells("tp1lt").Value = 5
+            b.btnok.PerformClick()
+        End Sub
         dlg.ShowDialog()
         Palettenkonto_v3.My.MyProject.Forms.frmBuchung = Nothing
         If Not IsNothing(Failure) Then Throw New Exception("in a form handler", Failure)
