@@ -192,10 +192,12 @@ Partial Class frmBuchung
         Me.FlowLayoutPanel2.Controls.Add(Me.gb_buchungsinfo)
         Me.FlowLayoutPanel2.Controls.Add(Me.gb_bewegungen)
         Me.FlowLayoutPanel2.Controls.Add(Me.gbcontrols)
+        Me.FlowLayoutPanel2.FlowDirection = System.Windows.Forms.FlowDirection.TopDown
         Me.FlowLayoutPanel2.Location = New System.Drawing.Point(10, 173)
         Me.FlowLayoutPanel2.MaximumSize = New System.Drawing.Size(550, 0)
         Me.FlowLayoutPanel2.Name = "FlowLayoutPanel2"
         Me.FlowLayoutPanel2.Size = New System.Drawing.Size(550, 523)
+        Me.FlowLayoutPanel2.WrapContents = False
         Me.FlowLayoutPanel2.TabIndex = 48
         '
         'gb_buchungsinfo

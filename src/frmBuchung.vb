@@ -55,6 +55,10 @@ Public Class frmBuchung
                 Fill_Userfield(i, DBEinstellungen, flp.Controls("cbuserfield" & i), buchung(page).tp1.key, buchung(page).tp2.key)
             End If
         Next
+        '-- Mono scales the fields but not the panels' widths, and sizes the panels without wrapping --
+        FlowLayoutPanel2.MaximumSize = New Size(gb_bewegungen.Width + 6, 0)
+        FlowLayoutPanel1.MaximumSize = New Size(gb_bewegungen.Width - 8, 0)
+        FlowLayoutPanel1.MinimumSize = New Size(FlowLayoutPanel1.MaximumSize.Width, FlowLayoutPanel1.GetPreferredSize(FlowLayoutPanel1.MaximumSize).Height)
         '-- Time control--
         dtpzeit.Enabled = Not DBEinstellungen.BuchungOhneZeit
         lbl_time.Enabled = Not DBEinstellungen.BuchungOhneZeit

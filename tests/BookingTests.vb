@@ -124,9 +124,13 @@ Public Class BookingTests
             Dim zeit As New Date(2024, 3, 5, 14, 30, 0)
             SelectRows(Main.grdTauschpartner, "key", TP(0), TP(1))
             SelectRows(Main.grdLadungstraeger, "key", LT(0), LT(1))
-            Dim rows As New List(Of Integer)
+            Dim rows As New List(Of Integer), shown As New List(Of Boolean)
             Handle("frmBuchung") = Sub(f)
                 Dim b As frmBuchung = f
+                ' The fields and buttons lie inside the dialog.
+                For Each c As Control In {b.tbbelegnr, b.cbuserfield1, b.grdBuchung, b.btnok, b.btnexit}
+                    shown.Add(b.ClientRectangle.Contains(b.RectangleToClient(c.Parent.RectangleToScreen(c.Bounds))))
+                Next
                 ' The carrier LT1 is taken out and added again, from the top of the list.
                 Dim r As Integer = b.grdBuchung.Rows.Cast(Of DataGridViewRow).First(Function(x) x.Cells("lt_key").Value = LT(1)).Index
                 DoubleClickCell(b.grdBuchung, "palett", r)
@@ -149,6 +153,7 @@ Public Class BookingTests
             Main.btntransact.PerformClick()
             Assert.Empty(Messages)
             Assert.Equal({1, 2}, rows)
+            Assert.Equal({True, True, True, True, True}, shown)
 
             Dim bu As clsBuchung = Loaded(Count("SELECT MAX(key) FROM bewegungen_kopf"))
             Assert.Equal({"B-1", "Text 1", "U1"}, {bu.belegnr, bu.text, bu.userfield1})
