@@ -37,17 +37,20 @@ Public Class SetupListFromTabControl
             For i As Integer = 0 To .Columns.Count - 1
                 If .Columns(i).DataPropertyName = "Text" Then
                     .Columns(i).DisplayIndex = 1
-                    .Columns(i).Width = 15
+                    ' The rest of the width: .NET fills it, Mono keeps a fill column's width as set.
+                    .Columns(i).Width = .ClientSize.Width - 5
                 ElseIf .Columns(i).DataPropertyName = "BackgroundImage" Then
                     .Columns(i).DisplayIndex = 0
-                    .Columns(i).Width = 3
+                    ' The least width (MinimumWidth 5): Mono throws below it, where .NET raises it.
+                    .Columns(i).Width = 5
                 Else
                     .Columns(i).Visible = False
                 End If
             Next
         End With
-        ' With no pages there is no first cell, and this throws.
-        lstEinstellungen.FirstDisplayedCell.Selected = True
+        ' With no pages there is no first row, and this throws. (Mono's FirstDisplayedCell stays
+        ' Nothing, so the first row is selected by its index.)
+        lstEinstellungen.Rows(0).Selected = True
         AddHandler lstEinstellungen.SelectionChanged, AddressOf lstEinstellungen_SelectionChanged
     End Sub
 
