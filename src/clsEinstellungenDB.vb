@@ -402,10 +402,12 @@ Public Class clsEinstellungenDB
         bSaldoCalc = IIf(Database.SystemGetString("SaldoCalc") = "1", True, False)
         bAutonumEditable = IIf(Database.SystemGetString("AutonumEditable") = "1", True, False)
         sSQL = Database.SystemGetString("AutonumField")
+        ' The entry of colAutonumfields itself, so a combo box bound to it finds it in its list
+        ' (Mono clears the selection for an object the list doesn't hold).
         If [Enum].IsDefined(GetType(AutonumFields), sSQL) Then
-            cAutonumField = New clsTransactionInfo([Enum].Parse(GetType(AutonumFields), sSQL))
+            cAutonumField = colAutonumfields([Enum].Parse(GetType(AutonumFields), sSQL))
         Else
-            cAutonumField = New clsTransactionInfo(AutonumFields.inactive)
+            cAutonumField = colAutonumfields(AutonumFields.inactive)
         End If
         sAutonumMask = Database.SystemGetString("AutonumMask")
         ' An empty stored mask falls back to "#", the constructor default.

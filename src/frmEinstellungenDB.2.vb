@@ -164,7 +164,8 @@ Partial Public Class frmEinstellungenDB
         ' Items must exist before SelectedItem is bound, or the stored AutonumberField cannot be
         ' selected.
         Fill_cb_numfield()
-        Me.cb_numfield.DataBindings.Add("SelectedItem", tmpEinstellungen, "AutonumberField", True, DataSourceUpdateMode.OnPropertyChanged)
+        ' A ComboBox has no SelectedItemChanged, so Mono writes SelectedItem back only on validation.
+        Me.cb_numfield.DataBindings.Add("SelectedItem", tmpEinstellungen, "AutonumberField", True, DataSourceUpdateMode.OnValidation)
         Me.cb_numeditable.DataBindings.Add("Checked", tmpEinstellungen, "AutonumberEditable", True, DataSourceUpdateMode.OnPropertyChanged)
 
         ' The handler is detached while the list is rebuilt, so the fill does not run

@@ -42,7 +42,7 @@ Public Class frmUserlist
 #Region "Grids"
     Private Sub grdUserlist_Fill()
         'Grid leeren
-        Me.grdUserlist.DataSource = VariantType.Null
+        Me.grdUserlist.DataSource = Nothing
 
         ' Without a database the grid stays empty and no list is loaded.
         If IsNothing(Database) Then Exit Sub
