@@ -579,8 +579,8 @@ Public Class clsDatenbank
             Dim keys() As String = IO.Directory.GetDirectories(Path)
             For key As Integer = 0 To keys.Length - 1
                 ' Only folders whose last path part is numeric are considered, so other folders
-                ' are never deleted.
-                Dim keypart As String = keys(key).Substring(keys(key).LastIndexOf("\") + 1)
+                ' are never deleted. GetFileName finds that part after "\" and after Mono's "/".
+                Dim keypart As String = IO.Path.GetFileName(keys(key))
                 If IsNumeric(keypart) Then
                     GetAllDocumtKeysFromPath.Add(CLng(keypart))
                 End If

@@ -153,6 +153,9 @@ Partial Public Class frmEinstellungenDB
         frmBenutzerAdd.Benutzer.Fax = selectedBenutzer.Fax
         frmBenutzerAdd.Benutzer.Email = selectedBenutzer.Email
         frmBenutzerAdd.ShowDialog()
+        ' Only OK turns -1 back into 0; after Cancel an unsaved user would otherwise be updated as
+        ' key -1 and never inserted.
+        If selectedBenutzer.key = -1 Then selectedBenutzer.key = 0
         frmBenutzerAdd = Nothing
     End Sub
 
@@ -346,6 +349,9 @@ Partial Public Class frmEinstellungenDB
 
     Private Sub tvBenutzer_AfterCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles tvBenutzer.AfterCheck
         If NoCheckEvent = True Then Return
+        ' Only right nodes (level 2) carry a right. Mono shows the check boxes of the other nodes
+        ' too, since it ignores TVM_SETITEM.
+        If e.Node.Level <> 2 Then Return
 
         For Each tmpBenutzer In tmpEinstellungen.colBenutzer
             ' Both key and name must match; the key is compared with the node name text.

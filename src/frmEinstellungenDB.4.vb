@@ -244,11 +244,11 @@ Partial Public Class frmEinstellungenDB
 
         If tabGroups.SelectedTab.Name = "_tauschpartnergroup" Then
             tmpEinstellungen.TPGruppen.Add("", 0)
-            TPbindingSource.ResetBindings(False)
+            ResetGroupBindings(TPbindingSource, grdGroupTP)
             gridToRefresh = grdGroupTP
         Else
             tmpEinstellungen.LTGruppen.Add("", 0)
-            LTbindingSource.ResetBindings(False)
+            ResetGroupBindings(LTbindingSource, grdGroupLT)
             gridToRefresh = grdGroupLT
         End If
 
@@ -367,6 +367,21 @@ Partial Public Class frmEinstellungenDB
         End Select
     End Function
 
+    ''' <summary>
+    ''' ResetBindings rebuilds the rows and drops their Tags, which hold the edited relations, so
+    ''' the Tags are put back on the rows of the same groups.
+    ''' </summary>
+    Private Sub ResetGroupBindings(ByVal Source As BindingSource, ByVal DataGrid As DataGridView)
+        Dim Tags As New Dictionary(Of Object, Object)
+        For Each datarow As DataGridViewRow In DataGrid.Rows
+            If Not IsNothing(datarow.Tag) Then Tags(datarow.DataBoundItem) = datarow.Tag
+        Next
+        Source.ResetBindings(False)
+        For Each datarow As DataGridViewRow In DataGrid.Rows
+            If Tags.ContainsKey(datarow.DataBoundItem) Then datarow.Tag = Tags(datarow.DataBoundItem)
+        Next
+    End Sub
+
     Private Function SaveGruppenzuordnungen(ByVal DataGrid As DataGridView) As Boolean
         SaveGruppenzuordnungen = False
 
@@ -464,8 +479,8 @@ Partial Public Class frmEinstellungenDB
 
         ' Both binding sources are reset whichever tab is active, so both must exist.
         ' grdGroups_Fill creates them, but only when a Database is present.
-        LTbindingSource.ResetBindings(False)
-        TPbindingSource.ResetBindings(False)
+        ResetGroupBindings(LTbindingSource, grdGroupLT)
+        ResetGroupBindings(TPbindingSource, grdGroupTP)
 
         datagrid = Nothing
         group = Nothing
