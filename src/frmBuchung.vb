@@ -139,7 +139,8 @@ Public Class frmBuchung
         Dim bgColor As Color = IIf(enabled, System.Drawing.SystemColors.Control, Color.PaleGreen)
         '-- Field disabling --
         dtpdatum.Enabled = enabled
-        dtpzeit.Enabled = enabled
+        ' Load has disabled the time for bookings without time; that stays.
+        dtpzeit.Enabled = enabled And Not DBEinstellungen.BuchungOhneZeit
         tbbelegnr.Enabled = enabled
         tbtext.Enabled = enabled
         cbuserfield1.Enabled = enabled

@@ -193,6 +193,8 @@ Partial Public Class frmEinstellungenDB
         ' The optional maximum date for a new mobile device defaults to the current time.
         Me.dtpmobilemaxdate.Value = Now
         Fill_cb_mobileuser()
+        ' Mono's bindings write the loaded values back while they bind; nothing is changed yet.
+        tmpEinstellungen.Changed = False
 
     End Sub
 
