@@ -81,8 +81,9 @@ Public Class clsEinstellungenDB
             Return Me.eUserfield_FillType(UserfieldNo)
         End Get
         Set(ByVal value As UserfieldFillTypes)
+            ' Mono validates every radio button when the dialog closes, which sets the same value.
+            If Me.eUserfield_FillType(UserfieldNo) <> value Then bChanged = True
             Me.eUserfield_FillType(UserfieldNo) = value
-            bChanged = True
         End Set
     End Property
     Public Property Userfield_FillFromSelection(ByVal UserfieldNo As Integer) As Boolean
@@ -99,8 +100,9 @@ Public Class clsEinstellungenDB
             Return Me.eUserfield_AutofillType(UserfieldNo)
         End Get
         Set(ByVal value As UserfieldAutoFillTypes)
+            ' Mono validates every radio button when the dialog closes, which sets the same value.
+            If Me.eUserfield_AutofillType(UserfieldNo) <> value Then bChanged = True
             Me.eUserfield_AutofillType(UserfieldNo) = value
-            bChanged = True
         End Set
     End Property
     Public Property Changed() As Boolean

@@ -374,11 +374,11 @@ Partial Public Class frmEinstellungenDB
     Private Sub ResetGroupBindings(ByVal Source As BindingSource, ByVal DataGrid As DataGridView)
         Dim Tags As New Dictionary(Of Object, Object)
         For Each datarow As DataGridViewRow In DataGrid.Rows
-            If Not IsNothing(datarow.Tag) Then Tags(datarow.DataBoundItem) = datarow.Tag
+            If Not IsNothing(datarow.Tag) AndAlso Not IsNothing(datarow.DataBoundItem) Then Tags(datarow.DataBoundItem) = datarow.Tag
         Next
         Source.ResetBindings(False)
         For Each datarow As DataGridViewRow In DataGrid.Rows
-            If Tags.ContainsKey(datarow.DataBoundItem) Then datarow.Tag = Tags(datarow.DataBoundItem)
+            If Not IsNothing(datarow.DataBoundItem) AndAlso Tags.ContainsKey(datarow.DataBoundItem) Then datarow.Tag = Tags(datarow.DataBoundItem)
         Next
     End Sub
 
