@@ -244,11 +244,11 @@ Partial Public Class frmEinstellungenDB
 
         If tabGroups.SelectedTab.Name = "_tauschpartnergroup" Then
             tmpEinstellungen.TPGruppen.Add("", 0)
-            ResetGroupBindings(TPbindingSource, grdGroupTP)
+            ResetGroupBindings(TPbindingSource, grdGroupTP, GroupTags(grdGroupTP))
             gridToRefresh = grdGroupTP
         Else
             tmpEinstellungen.LTGruppen.Add("", 0)
-            ResetGroupBindings(LTbindingSource, grdGroupLT)
+            ResetGroupBindings(LTbindingSource, grdGroupLT, GroupTags(grdGroupLT))
             gridToRefresh = grdGroupLT
         End If
 
@@ -368,17 +368,21 @@ Partial Public Class frmEinstellungenDB
     End Function
 
     ''' <summary>
-    ''' ResetBindings rebuilds the rows and drops their Tags, which hold the edited relations, so
-    ''' the Tags are put back on the rows of the same groups.
+    ''' The row Tags (the edited relations) by group. ResetBindings rebuilds the rows and drops
+    ''' their Tags, so they are read before a group is removed and put back after the reset.
     ''' </summary>
-    Private Sub ResetGroupBindings(ByVal Source As BindingSource, ByVal DataGrid As DataGridView)
+    Private Function GroupTags(ByVal DataGrid As DataGridView) As Dictionary(Of Object, Object)
         Dim Tags As New Dictionary(Of Object, Object)
         For Each datarow As DataGridViewRow In DataGrid.Rows
-            If Not IsNothing(datarow.Tag) AndAlso Not IsNothing(datarow.DataBoundItem) Then Tags(datarow.DataBoundItem) = datarow.Tag
+            If Not IsNothing(datarow.Tag) Then Tags(datarow.DataBoundItem) = datarow.Tag
         Next
+        Return Tags
+    End Function
+
+    Private Sub ResetGroupBindings(ByVal Source As BindingSource, ByVal DataGrid As DataGridView, ByVal Tags As Dictionary(Of Object, Object))
         Source.ResetBindings(False)
         For Each datarow As DataGridViewRow In DataGrid.Rows
-            If Not IsNothing(datarow.DataBoundItem) AndAlso Tags.ContainsKey(datarow.DataBoundItem) Then datarow.Tag = Tags(datarow.DataBoundItem)
+            If Tags.ContainsKey(datarow.DataBoundItem) Then datarow.Tag = Tags(datarow.DataBoundItem)
         Next
     End Sub
 
@@ -465,6 +469,7 @@ Partial Public Class frmEinstellungenDB
 
         Call GetGridSpecificStuff(RowIndex, eType)
         Call InsertGrouprelationIntoGridTag(datagrid.SelectedRows(0).Tag, eType, group.Groupelements(RowIndex).Key)
+        Dim TPTags As Dictionary(Of Object, Object) = GroupTags(grdGroupTP), LTTags As Dictionary(Of Object, Object) = GroupTags(grdGroupLT)
 
         ' When elements are still assigned, No keeps the group and its relations. Yes removes the
         ' relations first and then the group.
@@ -479,8 +484,8 @@ Partial Public Class frmEinstellungenDB
 
         ' Both binding sources are reset whichever tab is active, so both must exist.
         ' grdGroups_Fill creates them, but only when a Database is present.
-        ResetGroupBindings(LTbindingSource, grdGroupLT)
-        ResetGroupBindings(TPbindingSource, grdGroupTP)
+        ResetGroupBindings(LTbindingSource, grdGroupLT, LTTags)
+        ResetGroupBindings(TPbindingSource, grdGroupTP, TPTags)
 
         datagrid = Nothing
         group = Nothing
