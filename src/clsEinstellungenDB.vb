@@ -81,8 +81,9 @@ Public Class clsEinstellungenDB
             Return Me.eUserfield_FillType(UserfieldNo)
         End Get
         Set(ByVal value As UserfieldFillTypes)
+            ' Mono validates every radio button when the dialog closes, which sets the same value.
+            If Me.eUserfield_FillType(UserfieldNo) <> value Then bChanged = True
             Me.eUserfield_FillType(UserfieldNo) = value
-            bChanged = True
         End Set
     End Property
     Public Property Userfield_FillFromSelection(ByVal UserfieldNo As Integer) As Boolean
@@ -99,8 +100,9 @@ Public Class clsEinstellungenDB
             Return Me.eUserfield_AutofillType(UserfieldNo)
         End Get
         Set(ByVal value As UserfieldAutoFillTypes)
+            ' Mono validates every radio button when the dialog closes, which sets the same value.
+            If Me.eUserfield_AutofillType(UserfieldNo) <> value Then bChanged = True
             Me.eUserfield_AutofillType(UserfieldNo) = value
-            bChanged = True
         End Set
     End Property
     Public Property Changed() As Boolean
@@ -402,10 +404,12 @@ Public Class clsEinstellungenDB
         bSaldoCalc = IIf(Database.SystemGetString("SaldoCalc") = "1", True, False)
         bAutonumEditable = IIf(Database.SystemGetString("AutonumEditable") = "1", True, False)
         sSQL = Database.SystemGetString("AutonumField")
+        ' The entry of colAutonumfields itself, so a combo box bound to it finds it in its list
+        ' (Mono clears the selection for an object the list doesn't hold).
         If [Enum].IsDefined(GetType(AutonumFields), sSQL) Then
-            cAutonumField = New clsTransactionInfo([Enum].Parse(GetType(AutonumFields), sSQL))
+            cAutonumField = colAutonumfields([Enum].Parse(GetType(AutonumFields), sSQL))
         Else
-            cAutonumField = New clsTransactionInfo(AutonumFields.inactive)
+            cAutonumField = colAutonumfields(AutonumFields.inactive)
         End If
         sAutonumMask = Database.SystemGetString("AutonumMask")
         ' An empty stored mask falls back to "#", the constructor default.
