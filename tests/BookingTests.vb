@@ -416,12 +416,13 @@ Public Class BookingTests
                 b.cbopentransactdocuments.Checked = True
                 b.btnok.PerformClick()
             End Sub
+            Dim before As List(Of frmDocBrowser) = Application.OpenForms.OfType(Of frmDocBrowser).ToList
             Main.btntransact.PerformClick()
             Dim k As Integer = Count("SELECT MAX(key) FROM bewegungen_kopf")
             Assert.NotNull(FastReport.Report.LastShown)
             Assert.Equal("Preview", FastReport.Report.LastShown.LastMode)
             Assert.Equal(k.ToString, FastReport.Report.LastShown.Parameters("buchungnr").ToString)
-            Dim browser As frmDocBrowser = Application.OpenForms.OfType(Of frmDocBrowser).Single
+            Dim browser As frmDocBrowser = Application.OpenForms.OfType(Of frmDocBrowser).Except(before).Single
             Assert.Equal(k, browser.DocKey)
             Assert.True(Directory.Exists(Path.Combine(docs, "transaction", k.ToString)))
             browser.Close()
