@@ -280,7 +280,7 @@ Module Allgemein
         Dim Key() As Byte = System.Text.Encoding.UTF8.GetBytes(IIf(Internal, CodeKey, CodeKeyMobile))
         Dim Data() As Byte
         Try
-            Data = IIf(Encode, System.Text.Encoding.UTF8.GetBytes(Text), Convert.FromBase64String(Text))
+            Data = If(Encode, System.Text.Encoding.UTF8.GetBytes(Text), Convert.FromBase64String(Text))
         Catch ex As FormatException
             Failed = True
             Return ""
