@@ -80,6 +80,34 @@ Public Class TPchangeTests
         Assert.DoesNotContain(kopf, AccountKopfKeys(a))
     End Sub
 
+    ''' <summary>Logs in through the login window: as hans, or as admin when user is "".</summary>
+    Private Sub Login(ByVal main As frmMain, ByVal file As String, ByVal user As String, ByVal password As String)
+        main.SetDbStatus(False)
+        FormHandlers("frmLogin") = Sub(f)
+                                       Dim l As frmLogin = CType(f, frmLogin)
+                                       l.cb_adminlogin.Checked = (user = "")
+                                       l.tbloginusername.Text = user
+                                       l.tbloginpassword.Text = password
+                                       l.btnok.PerformClick()
+                                   End Sub
+        main.SetDbStatus(ConnectToDatabase(clsDatenbank.DBTypes.SQLite, file))
+    End Sub
+
+    ''' <summary>DB settings › users: a button of the locked partner for the user, then OK. Returns the shown partner.</summary>
+    Private Function LockButton(ByVal main As frmMain, ByVal key As Integer, ByVal Clear As Boolean) As String
+        Dim lockedText As String = Nothing
+        FormHandlers("frmEinstellungenDB") = Sub(f)
+                                                 Dim s As frmEinstellungenDB = CType(f, frmEinstellungenDB)
+                                                 s.tabSetup.SelectedTab = s._setupUser
+                                                 s.tvBenutzer.SelectedNode = s.tvBenutzer.Nodes(CStr(key))
+                                                 If Clear Then s.btneraselockedtp.PerformClick() Else s.btnSelectLockedTP.PerformClick()
+                                                 lockedText = s.lbllockedtp.Text
+                                                 s.btnok.PerformClick()
+                                             End Sub
+        main.MnudbsetupToolStripMenuItem1.PerformClick()
+        Return lockedText
+    End Function
+
     <Fact>
     Public Sub Job2_UserLockedToPartnerSeesOnlyItsAccount()
         Dim file As String = NewSQLiteDB()
@@ -87,33 +115,20 @@ Public Class TPchangeTests
         Dim lt As Integer = NewLT()
         Dim kopfAB As Integer = NewBooking(a, b, lt)
         Dim kopfCB As Integer = NewBooking(c, b, lt)
-        Database.SystemSet("benutzersteuerung", "1", Nothing)
         Dim user As New clsBenutzer(0, "hans", "pw")
         Assert.True(user.Update)
-
-        ' The users page of the DB settings: choose the partner, then save the user.
-        FormHandlers("frmTPchange") = Sub(f) Choose(CType(f, frmTPchange), a)
-        Dim tc As frmTPchange = Palettenkonto_v3.My.MyProject.Forms.frmTPchange
-        tc.FormTitle = ml.getML("frmSelectLockedTP")
-        tc.TPGruppen = New clsGruppeWithGroups(Elementtypes.tp)
-        Assert.Equal(DialogResult.OK, tc.ShowDialog())
-        Dim tp As New clsTauschpartner
-        tp.Load(tc.TPKey)
-        Palettenkonto_v3.My.MyProject.Forms.frmTPchange = Nothing
-        user.LockedTP = tp
-        Assert.True(user.Update)
+        Database.SystemSet("adminkennwort", CodeString("secret", True, False, True), Nothing)
+        Database.SystemSet("benutzersteuerung", "1", Nothing)
 
         FormHandlers("frmTip") = Sub(tip) tip.Close()
-        FormHandlers("frmLogin") = Sub(f)
-                                       Dim l As frmLogin = CType(f, frmLogin)
-                                       l.tbloginusername.Text = "hans"
-                                       l.tbloginpassword.Text = "pw"
-                                       l.btnok.PerformClick()
-                                   End Sub
         Dim main As frmMain = Palettenkonto_v3.My.MyProject.Forms.frmMain
         main.Show()
         Application.DoEvents()
-        main.SetDbStatus(ConnectToDatabase(clsDatenbank.DBTypes.SQLite, file))
+        Login(main, file, "", "secret")
+        FormHandlers("frmTPchange") = Sub(f) Choose(CType(f, frmTPchange), a)
+        Assert.StartsWith("Alpha", LockButton(main, user.key, False))
+
+        Login(main, file, "hans", "pw")
         Assert.Equal(a, Database.mainkey)
         Assert.False(main.btnmakemain.Enabled)
         ' All partners selected: the account of the main partner against everyone.
@@ -123,18 +138,10 @@ Public Class TPchangeTests
         Assert.Contains(kopfAB, shown)
         Assert.DoesNotContain(kopfCB, shown)
 
-        ' "Clear" sets an empty partner; the next login is not locked.
-        user.LockedTP = New clsTauschpartner
-        Assert.True(user.Update)
-        main.SetDbStatus(False)
-        FormHandlers.Remove("frmLogin")
-        FormHandlers("frmLogin") = Sub(f)
-                                       Dim l As frmLogin = CType(f, frmLogin)
-                                       l.tbloginusername.Text = "hans"
-                                       l.tbloginpassword.Text = "pw"
-                                       l.btnok.PerformClick()
-                                   End Sub
-        main.SetDbStatus(ConnectToDatabase(clsDatenbank.DBTypes.SQLite, file))
+        ' "Clear" removes the lock.
+        Login(main, file, "", "secret")
+        Assert.Equal(vbNewLine, LockButton(main, user.key, True))
+        Login(main, file, "hans", "pw")
         Assert.Equal(0, DBBenutzer.LockedTPKey)
         Assert.True(main.btnmakemain.Enabled)
         main.Close()
