@@ -55,6 +55,10 @@ Public Class frmBuchung
                 Fill_Userfield(i, DBEinstellungen, flp.Controls("cbuserfield" & i), buchung(page).tp1.key, buchung(page).tp2.key)
             End If
         Next
+        '-- Mono scales the fields but not the panels' widths, and sizes the panels without wrapping --
+        FlowLayoutPanel2.MaximumSize = New Size(gb_bewegungen.Width + 6, 0)
+        FlowLayoutPanel1.MaximumSize = New Size(gb_bewegungen.Width - 8, 0)
+        FlowLayoutPanel1.MinimumSize = New Size(FlowLayoutPanel1.MaximumSize.Width, FlowLayoutPanel1.GetPreferredSize(FlowLayoutPanel1.MaximumSize).Height)
         '-- Time control--
         dtpzeit.Enabled = Not DBEinstellungen.BuchungOhneZeit
         lbl_time.Enabled = Not DBEinstellungen.BuchungOhneZeit
@@ -108,9 +112,9 @@ Public Class frmBuchung
         ' Both pickers bind to the same zeit property, one showing the date part and one the time
         ' part. Each binding is cleared first because this method runs again on every page switch,
         ' and binding the same control property twice throws.
-        dtpdatum.DataBindings.Add("value", buchung(page), "zeit", True, DataSourceUpdateMode.OnPropertyChanged)
+        dtpdatum.DataBindings.Add("Value", buchung(page), "zeit", True, DataSourceUpdateMode.OnPropertyChanged)
         dtpzeit.DataBindings.Clear()
-        dtpzeit.DataBindings.Add("value", buchung(page), "zeit", True, DataSourceUpdateMode.OnPropertyChanged)
+        dtpzeit.DataBindings.Add("Value", buchung(page), "zeit", True, DataSourceUpdateMode.OnPropertyChanged)
         '-- belegnr --
         tbbelegnr.DataBindings.Clear()
         tbbelegnr.DataBindings.Add("Text", buchung(page), "belegnr", True, DataSourceUpdateMode.OnPropertyChanged)
@@ -139,7 +143,8 @@ Public Class frmBuchung
         Dim bgColor As Color = IIf(enabled, System.Drawing.SystemColors.Control, Color.PaleGreen)
         '-- Field disabling --
         dtpdatum.Enabled = enabled
-        dtpzeit.Enabled = enabled
+        ' Load has disabled the time for bookings without time; that stays.
+        dtpzeit.Enabled = enabled And Not DBEinstellungen.BuchungOhneZeit
         tbbelegnr.Enabled = enabled
         tbtext.Enabled = enabled
         cbuserfield1.Enabled = enabled
@@ -467,7 +472,7 @@ Public Class frmBuchung
                 If strLTKeysToExclude <> "" Then strLTKeysToExclude &= ","
                 strLTKeysToExclude &= velem.lt_key
             Next
-            strWhere = "AND key NOT IN (" & strLTKeysToExclude & ")"
+            If strLTKeysToExclude <> "" Then strWhere = "AND key NOT IN (" & strLTKeysToExclude & ")"
         End If
         strSQL = "SELECT kurzbez, key FROM ladungstraeger WHERE killed = 0 " & strWhere & " ORDER BY kurzbez"
         '-- Fill combobox
@@ -475,6 +480,7 @@ Public Class frmBuchung
         cbnewlt.DataSource = mdlDatenbank.Database.DBSpecial.GetDataset(strSQL, False).Tables("table")
         cbnewlt.ValueMember = "key"
         cbnewlt.DisplayMember = "kurzbez"
+        cbnewlt.SelectedIndex = -1
         AddHandler cbnewlt.SelectedValueChanged, AddressOf cbnewlt_SelectedValueChanged
     End Sub
 #End Region
