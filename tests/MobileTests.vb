@@ -71,43 +71,32 @@ Public Class MobileTests
         Dim s As String = Guid.NewGuid.ToString("N")
         MobileHead(1, s, a, b, "ok", {l1, 2, 1, 0, 1})
         MobileHead(2, s, a, 999, "nopartner", {l1, 2, 1, 0, 1})
-        MobileHead(4, s, a, b, "killedlt", {l1, 2, 1, 0, 1}, {lkilled, 1, 1, 0, 1})
-        MobileHead(5, s, a, a, "self", {l1, 2, 1, 0, 1})
-        MobileHead(6, s, a, b, "empty", {l1, 0, 1, 0, 1})
+        MobileHead(3, s, a, b, "killedlt", {l1, 2, 1, 0, 1}, {lkilled, 1, 1, 0, 1})
+        MobileHead(4, s, a, a, "self", {l1, 2, 1, 0, 1})
+        MobileHead(5, s, a, b, "empty", {l1, 0, 1, 0, 1})
 
         Answers.Enqueue(DialogResult.Yes)
         ClickImport()
 
         Assert.Equal(ml.getML("message063", "1"), LastMessage())
-        Assert.Equal({2, 4, 5, 6}, Rows("SELECT key FROM mobil_bewegungen_kopf ORDER BY key").Cast(Of DataRow).Select(Function(r) CInt(r("key"))).ToArray)
+        Assert.Equal({2, 3, 4, 5}, Rows("SELECT key FROM mobil_bewegungen_kopf ORDER BY key").Cast(Of DataRow).Select(Function(r) CInt(r("key"))).ToArray)
         Assert.Equal(5, Rows("SELECT * FROM mobil_bewegungen").Count)
         Assert.Equal(1, Rows("SELECT * FROM bewegungen_kopf").Count)
 
         Dim log As String = File.ReadAllText(WriteLog(mdlMobile.MobilLogName, ""))
         Assert.Contains(ml.getML("mobilelog003", "2", s, "nopartner") & " " & ml.getML("mobilelog004", "999"), log)
-        Assert.Contains(ml.getML("mobilelog003", "4", s, "killedlt") & " " & ml.getML("mobilelog005", lkilled), log)
-        Assert.Contains(ml.getML("mobilelog003", "5", s, "self") & " " & ml.getML("mobilelog009"), log)
-        Assert.Contains(ml.getML("mobilelog003", "6", s, "empty") & " " & ml.getML("mobilelog006"), log)
+        Assert.Contains(ml.getML("mobilelog003", "3", s, "killedlt") & " " & ml.getML("mobilelog005", lkilled), log)
+        Assert.Contains(ml.getML("mobilelog003", "4", s, "self") & " " & ml.getML("mobilelog009"), log)
+        Assert.Contains(ml.getML("mobilelog003", "5", s, "empty") & " " & ml.getML("mobilelog006"), log)
         Assert.Contains(ml.getML("mobilelog002", "1", s, "ok", Rows("SELECT key FROM bewegungen_kopf")(0)("key").ToString), log)
     End Sub
 
-    ''' <summary>
-    ''' Jobs 1 and 2 by the steps of btnaddmobile_Click and ShowMobileBarcode, while the settings
-    ''' dialog can't be opened under Mono.
-    ''' </summary>
     <Fact>
     Public Sub DeviceGetsQRCodeWithItsParameters()
         TestEnv.NewSQLiteDB()
+        Database.SystemSet("DBIP", "127.0.0.1")
+        Database.SystemSet("DBPort", "9871")
         Assert.True(New clsBenutzer(0, "fahrer", "geheim1").Update())
-        Dim user As clsBenutzer = BenutzerLoadAll()(0)
-        Dim con As New clsMobileconnection(user, "Stapler 3", DateSerial(9870, 12, 31))
-        Do
-            con.GenerateToken()
-        Loop While con.CountTokenInDB > 0
-        Assert.True(con.Save())
-
-        Dim tmp As New Dictionary(Of String, String) From {{"benutzer", con.Benutzername}, {"kennwort", CodeString(con.Benutzer.kennwort, True)},
-            {"ip", "127.0.0.1"}, {"port", "9871"}, {"token", con.Token}, {"enddate", GetDateStringFromDate(con.Enddate)}, {"demo", IIf(Licence.Valid, "0", "1")}}
         Dim payload As String = "", info As String = ""
         FormHandlers("frmBMP") = Sub(f)
                                      Dim bmp As frmBMP = CType(f, frmBMP)
@@ -115,22 +104,37 @@ Public Class MobileTests
                                      info = bmp.lblinfo.Text
                                      bmp.btnexit.PerformClick()
                                  End Sub
-        Dim form As New frmBMP
-        form.pic.Image = GetQRCode(CodeString(BuildUrlparams(tmp), True))
-        form.InfoText = ml.getML("BMPInfoMsg", "127.0.0.1:9871", con.Tag, con.Benutzername)
-        form.ShowDialog()
+        Dim dlg As frmEinstellungenDB = Palettenkonto_v3.My.MyProject.Forms.frmEinstellungenDB
+        dlg.Show()
+        dlg.tabSetup.SelectedTab = dlg._setupMobile
+        Application.DoEvents()
 
+        ' Job 1: without a user the device is refused, with one its QR code is shown and it is listed.
+        dlg.btnaddmobile.PerformClick()
+        Assert.Equal(ml.getML("message061"), LastMessage())
+        Assert.Equal(0, Rows("SELECT * FROM mobil_connections").Count)
+        dlg.cb_mobileuser.SelectedIndex = 0
+        dlg.tb_mobiletag.Text = "Stapler 3"
+        dlg.btnaddmobile.PerformClick()
+        Dim token As String = Rows("SELECT token FROM mobil_connections")(0)("token").ToString
         Dim p As Dictionary(Of String, String) = CodeString(payload, False).Split("&"c).ToDictionary(Function(kv) kv.Split("="c)(0), Function(kv) Uri.UnescapeDataString(kv.Split("="c)(1)))
-        Assert.Equal({"fahrer", "geheim1", "127.0.0.1", "9871", con.Token, "9870-12-31 00:00:00", "1"},
+        Assert.Equal({"fahrer", "geheim1", "127.0.0.1", "9871", token, GetDateStringFromDate(DateSerial(9870, 12, 31)), "1"},
                      {p("benutzer"), CodeString(p("kennwort"), False), p("ip"), p("port"), p("token"), p("enddate"), p("demo")})
         Assert.Equal(ml.getML("BMPInfoMsg", "127.0.0.1:9871", "Stapler 3", "fahrer"), info)
+        Assert.Equal(1, dlg.grdMobileUser.Rows.Count)
+        Assert.Equal("Stapler 3", dlg.grdMobileUser.Rows(0).Cells("Tag").Value)
 
-        ' The device is listed, not activated; removing it empties the list.
-        Dim listed As clsMobileconnection = Database.MobilConLoadAll(BenutzerLoadAll()).Single
-        Assert.Equal({"Stapler 3", "fahrer", con.Token, "False"}, {listed.Tag, listed.Benutzername, listed.Token, listed.Activated.ToString})
-        Assert.True(listed.Kill())
-        Assert.Empty(Database.MobilConLoadAll(BenutzerLoadAll()))
-        OpenMobilLogFile()
+        ' Job 2: a device not yet activated shows its QR code again; remove it; open the log.
+        payload = ""
+        dlg.grdMobileUser.CurrentCell = dlg.grdMobileUser.Rows(0).Cells("Tag")
+        GetType(frmEinstellungenDB).GetMethod("grdMobileUser_CellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(dlg, {dlg.grdMobileUser, New DataGridViewCellEventArgs(0, 0)})
+        Assert.Equal(token, CodeString(payload, False).Split("&"c).First(Function(kv) kv.StartsWith("token=")).Substring(6))
+        dlg.grdMobileUser.Rows(0).Selected = True
+        dlg.btnremovemobile.PerformClick()
+        Assert.Equal(0, Rows("SELECT * FROM mobil_connections").Count)
+        Assert.Equal(0, dlg.grdMobileUser.Rows.Count)
+        dlg.btnmobileopenlog.PerformClick()
+        dlg.Close()
     End Sub
 
 End Class
