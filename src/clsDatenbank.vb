@@ -579,8 +579,8 @@ Public Class clsDatenbank
             Dim keys() As String = IO.Directory.GetDirectories(Path)
             For key As Integer = 0 To keys.Length - 1
                 ' Only folders whose last path part is numeric are considered, so other folders
-                ' are never deleted.
-                Dim keypart As String = keys(key).Substring(keys(key).LastIndexOf("\") + 1)
+                ' are never deleted. GetFileName finds that part after "\" and after Mono's "/".
+                Dim keypart As String = IO.Path.GetFileName(keys(key))
                 If IsNumeric(keypart) Then
                     GetAllDocumtKeysFromPath.Add(CLng(keypart))
                 End If
@@ -957,7 +957,11 @@ Public Class clsDatenbank
     End Sub
 
 #End Region
-    ' TEMPORARY placeholder
+    ''' <summary>
+    ''' The mobile app writes lastcontact into mobil_connections itself at each contact. Nothing else
+    ''' in the database tells when a device was last seen (the mobile bookings carry no device), so
+    ''' the SELECT in MobilConLoadAll already reads the current value and there is nothing to update.
+    ''' </summary>
     Public Sub MobilConRefreshLastContact()
     End Sub
 End Class

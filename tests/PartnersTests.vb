@@ -10,8 +10,6 @@ Public Class PartnersTests
 
     Private Shared Function OpenMain() As frmMain
         TestEnv.Init()
-        ' a fresh tip window: the watcher answers each window object only once
-        Palettenkonto_v3.My.MyProject.Forms.frmTip = Nothing
         FormHandlers("frmTip") = Sub(t) t.Close()
         Dim f As frmMain = Palettenkonto_v3.My.MyProject.Forms.frmMain
         ' Shown (tip, autoconnect off) has to be over before the database is connected
