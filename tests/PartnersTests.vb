@@ -3,11 +3,11 @@
 ''' </summary>
 Public Class PartnersTests
 
+    Private Shared DBFile As String
+
     ''' <summary>
     ''' Shows the main window and connects it to a new SQLite database, as the program does.
     ''' </summary>
-    Private Shared DBFile As String
-
     Private Shared Function OpenMain() As frmMain
         TestEnv.Init()
         FormHandlers("frmTip") = Sub(t) t.Close()
@@ -38,7 +38,7 @@ Public Class PartnersTests
     End Sub
 
     Private Shared Function KeyOf(table As String, kurzbez As String) As Integer
-        Return CInt(Database.DBSpecial.GetDataset("SELECT key FROM " & table & " WHERE kurzbez = '" & kurzbez & "'", False).Tables("table").Rows(0)(0))
+        Return CInt(Database.DBSpecial.GetDataset("SELECT key FROM " & table & " WHERE kurzbez = '" & SQLConform(kurzbez) & "'", False).Tables("table").Rows(0)(0))
     End Function
 
     Private Shared Function Scalar(sql As String) As Object
