@@ -203,6 +203,7 @@ Public Class PartnersTests
                                                      t.btnok.PerformClick()
                                                  End Sub
             f.btnLadungstraegerEdit.PerformClick()
+            File.Delete(png)
             Assert.Equal("1200x800", Scalar("SELECT bez2 FROM ladungstraeger WHERE key = " & l))
             Assert.Equal(1L, CLng(Scalar("SELECT COUNT(*) FROM grouprelations WHERE type = 'lt' AND type_key = " & l)))
             Using img As Image = New ImageConverter().ConvertFrom(Convert.FromBase64String(Scalar("SELECT image FROM ladungstraeger WHERE key = " & l)))
