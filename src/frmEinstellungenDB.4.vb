@@ -244,11 +244,11 @@ Partial Public Class frmEinstellungenDB
 
         If tabGroups.SelectedTab.Name = "_tauschpartnergroup" Then
             tmpEinstellungen.TPGruppen.Add("", 0)
-            TPbindingSource.ResetBindings(False)
+            ResetGroupBindings(TPbindingSource, grdGroupTP, GroupTags(grdGroupTP))
             gridToRefresh = grdGroupTP
         Else
             tmpEinstellungen.LTGruppen.Add("", 0)
-            LTbindingSource.ResetBindings(False)
+            ResetGroupBindings(LTbindingSource, grdGroupLT, GroupTags(grdGroupLT))
             gridToRefresh = grdGroupLT
         End If
 
@@ -367,6 +367,25 @@ Partial Public Class frmEinstellungenDB
         End Select
     End Function
 
+    ''' <summary>
+    ''' The row Tags (the edited relations) by group. ResetBindings rebuilds the rows and drops
+    ''' their Tags, so they are read before a group is removed and put back after the reset.
+    ''' </summary>
+    Private Function GroupTags(ByVal DataGrid As DataGridView) As Dictionary(Of Object, Object)
+        Dim Tags As New Dictionary(Of Object, Object)
+        For Each datarow As DataGridViewRow In DataGrid.Rows
+            If Not IsNothing(datarow.Tag) Then Tags(datarow.DataBoundItem) = datarow.Tag
+        Next
+        Return Tags
+    End Function
+
+    Private Sub ResetGroupBindings(ByVal Source As BindingSource, ByVal DataGrid As DataGridView, ByVal Tags As Dictionary(Of Object, Object))
+        Source.ResetBindings(False)
+        For Each datarow As DataGridViewRow In DataGrid.Rows
+            If Tags.ContainsKey(datarow.DataBoundItem) Then datarow.Tag = Tags(datarow.DataBoundItem)
+        Next
+    End Sub
+
     Private Function SaveGruppenzuordnungen(ByVal DataGrid As DataGridView) As Boolean
         SaveGruppenzuordnungen = False
 
@@ -450,6 +469,7 @@ Partial Public Class frmEinstellungenDB
 
         Call GetGridSpecificStuff(RowIndex, eType)
         Call InsertGrouprelationIntoGridTag(datagrid.SelectedRows(0).Tag, eType, group.Groupelements(RowIndex).Key)
+        Dim TPTags As Dictionary(Of Object, Object) = GroupTags(grdGroupTP), LTTags As Dictionary(Of Object, Object) = GroupTags(grdGroupLT)
 
         ' When elements are still assigned, No keeps the group and its relations. Yes removes the
         ' relations first and then the group.
@@ -464,8 +484,8 @@ Partial Public Class frmEinstellungenDB
 
         ' Both binding sources are reset whichever tab is active, so both must exist.
         ' grdGroups_Fill creates them, but only when a Database is present.
-        LTbindingSource.ResetBindings(False)
-        TPbindingSource.ResetBindings(False)
+        ResetGroupBindings(LTbindingSource, grdGroupLT, LTTags)
+        ResetGroupBindings(TPbindingSource, grdGroupTP, TPTags)
 
         datagrid = Nothing
         group = Nothing
