@@ -35,7 +35,7 @@ Public Class ClientSettingsTests
         S.DBAutoconnect = False
         If Not FormHandlers.ContainsKey("frmTip") Then FormHandlers("frmTip") = Sub(tip) tip.Close()
         Palettenkonto_v3.My.MyProject.Forms.frmTip = Nothing
-        Palettenkonto_v3.My.MyProject.Forms.frmMain = Nothing
+        DropMain()
         Dim f As frmMain = Palettenkonto_v3.My.MyProject.Forms.frmMain
         f.Show()
         Application.DoEvents()
@@ -155,7 +155,7 @@ Public Class ClientSettingsTests
         S.DBAutoconnectpath = file
         S.DBAutoconnect = True
         frmMain.StartParams.Remove("NoAutoconnect")
-        Palettenkonto_v3.My.MyProject.Forms.frmMain = Nothing
+        DropMain()
         Dim f As frmMain = Palettenkonto_v3.My.MyProject.Forms.frmMain
         Try
             f.Show()

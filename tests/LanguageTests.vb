@@ -34,7 +34,7 @@ Public Class LanguageTests
                         If Regex.IsMatch(s, "^(Text not found|Error\d?$)") Then bad.Add(lang & " " & t.Name & ": " & s)
                     Next
                     ' a new frmMain for the next language: tab pages are translated only once
-                    If t.Name = "frmMain" Then Palettenkonto_v3.My.MyProject.Forms.frmMain = Nothing Else f.Dispose()
+                    If t.Name = "frmMain" Then DropMain() Else f.Dispose()
                 Next
             Next
         Finally

@@ -84,6 +84,19 @@ Public Module TestEnv
     End Function
 
     ''' <summary>
+    ''' Drops the default main window; its selections are cleared first, since disposing a grid
+    ''' with a selection raises SelectionChanged on the half-disposed window.
+    ''' </summary>
+    Public Sub DropMain()
+        Dim old As frmMain = Palettenkonto_v3.My.MyProject.Forms.m_frmMain
+        If old IsNot Nothing AndAlso Not old.IsDisposed Then
+            old.grdTauschpartner.ClearSelection()
+            old.grdLadungstraeger.ClearSelection()
+        End If
+        Palettenkonto_v3.My.MyProject.Forms.frmMain = Nothing
+    End Sub
+
+    ''' <summary>
     ''' Creates a new SQLite database with the program's own script and connects to it as admin.
     ''' </summary>
     Public Function NewSQLiteDB() As String
