@@ -19,7 +19,7 @@ Public Class clsLicence
         End Set
     End Property
 
-    Public ReadOnly Property Valid() As Boolean
+    Public Overridable ReadOnly Property Valid() As Boolean
         Get
             Return False
         End Get

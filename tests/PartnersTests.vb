@@ -158,9 +158,9 @@ Public Class PartnersTests
     ''' </summary>
     Private Shared Sub PickFile(d As Form, file As String)
         Const flags As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
-        Dim owner As Object = GetType(CommonDialog).GetNestedType("DialogForm", flags).GetField("owner", flags).GetValue(d)
-        CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(owner), ComboBox).Text = file
-        CType(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(owner), Button).PerformClick()
+        Dim owner As FileDialog = GetType(CommonDialog).GetNestedType("DialogForm", flags).GetField("owner", flags).GetValue(d)
+        owner.FileName = file
+        d.DialogResult = DialogResult.OK
     End Sub
 
     <Fact>

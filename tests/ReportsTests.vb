@@ -97,10 +97,20 @@ Public Class ReportsTests
         Assert.Equal(20, CInt(r.RegisteredData.Tables("bestand").Rows(0)("value")))
     End Sub
 
+    ''' <summary>A licence that a test sets for itself; the program has no way to a valid one.</summary>
+    Private Class TestLicence
+        Inherits clsLicence
+        Public Overrides ReadOnly Property Valid As Boolean
+            Get
+                Return True
+            End Get
+        End Property
+    End Class
+
     ' Verwalten and Neu both end in MakeAuswertung's licence check before any file is asked for;
-    ' the unlicensed program can't reach Design, so the refusal is what is tested.
+    ' behind that check, edit mode opens the designer.
     <Fact>
-    Public Sub ReportDesignIsRefusedWithoutLicence()
+    Public Sub ReportDesignIsRefusedWithoutLicenceAndOpensBehindIt()
         Dim f As frmMain = ShowMainWithNewDB()
         For Each item As ToolStripMenuItem In {f.EditanalysisToolStripMenuItem, f.CreateanalysisToolStripMenuItem}
             Messages.Clear()
@@ -110,6 +120,16 @@ Public Class ReportsTests
         Messages.Clear()
         Assert.Null(Shown(Sub() MakeAuswertung("-1", "-1", "-1", Editmode:=True, ReportFile:=ReportFile("Tauschbeleg.frx"))))
         Assert.Equal(ml.getML("message056"), LastMessage())
+
+        Allgemein.Licence = New TestLicence
+        Try
+            Dim r As Report = Shown(Sub() MakeAuswertung("-1", "-1", "-1", Editmode:=True, ReportFile:=ReportFile("Tauschbeleg.frx")))
+            Assert.Equal("Design", r.LastMode)
+            Assert.Equal(ReportFile("Tauschbeleg.frx"), r.FileName)
+            Assert.False(r.Pages(0).Watermark.Enabled)
+        Finally
+            Allgemein.Licence = New clsLicence
+        End Try
         f.Close()
     End Sub
 
