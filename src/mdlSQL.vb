@@ -81,12 +81,12 @@ Module mdlSQL
         ' SaldoCalc = 1 negates both balances: Eingang 10 and Ausgang 4 give Saldo 6, or -6.
         ' vEingang weights each count by its multiplier, so 10 at factor 2 gives 20.
         q = "Select lt_kurzbez, lt_key, " & _
-                    "sum(Eingang) As Eingang, " & _
-                    "sum(Ausgang) As Ausgang, " & _
-                    "((sum(eingang)-sum(ausgang)) * " & SaldoCalc & ") As Saldo, " & _
-                    "sum(vEingang) As vEingang, " & _
-                    "sum(vAusgang) As vAusgang, " & _
-                    "((sum(veingang)-sum(vausgang)) * " & SaldoCalc & ") As vSaldo " & _
+                    "sum(Eingang) As ""Eingang"", " & _
+                    "sum(Ausgang) As ""Ausgang"", " & _
+                    "((sum(eingang)-sum(ausgang)) * " & SaldoCalc & ") As ""Saldo"", " & _
+                    "sum(vEingang) As ""vEingang"", " & _
+                    "sum(vAusgang) As ""vAusgang"", " & _
+                    "((sum(veingang)-sum(vausgang)) * " & SaldoCalc & ") As ""vSaldo"" " & _
             "FROM (" & SubQ & ") As sum " & _
             "GROUP BY lt_kurzbez, lt_key"
 
@@ -101,8 +101,8 @@ Module mdlSQL
             ' Bestand is stock plus Eingang minus Ausgang, so 50 + 10 - 4 = 56, and SaldoCalc has
             ' no effect on it. The LEFT JOIN keeps carriers without stock rows, whose Bestand is
             ' then NULL.
-            q = "Select lt_kurzbez, lt_key, Eingang, Ausgang, Saldo, vEingang, vAusgang, vSaldo, " & _
-                "((sumvalue+Eingang)-Ausgang) As Bestand " & minvalue & _
+            q = "Select lt_kurzbez, lt_key, ""Eingang"", ""Ausgang"", ""Saldo"", ""vEingang"", ""vAusgang"", ""vSaldo"", " & _
+                "((sumvalue+""Eingang"")-""Ausgang"") As ""Bestand"" " & minvalue & _
                 "FROM (" & _
                 "Select * " & _
                 "FROM (" & q & ") As mainsum " & _
@@ -133,7 +133,7 @@ Module mdlSQL
             row1 = IIf(i = 1, "1", "2")
             row2 = IIf(i = 1, "2", "1")
             'SubQuery formulieren
-            q &= String.Format("Select bewegungen_kopf.lock As lock, bewegungen.key As key, bewegungen_kopf_key As kopf_key, bewegungen_kopf.zeit As zeit, tp{0}_lt As Eingang, tp{0}_lt_multi As Eingang_multifaktor, tp{1}_lt As Ausgang, tp{1}_lt_multi As Ausgang_multifaktor, ladungstraeger.kurzbez As lt_kurzbez, ladungstraeger.bez1 As lt_bez1, ladungstraeger.bez2 As lt_bez2, tauschpartner.kurzbez As tp_kurzbez, tauschpartner.bez1 As tp_bez1, tauschpartner.bez2 As tp_bez2, tauschpartner.strasse As tp_strasse, tauschpartner.land As tp_land, tauschpartner.plz As tp_plz, tauschpartner.ort As tp_ort, valid_key, validated.create_user As validated_create_user, validated.create_time As validated_create_time, validated.bemerkung As validated_bemerkung, bewegungen_kopf.text As text, bewegungen_kopf.belegnr As belegnr, bewegungen.bemerkung As bemerkung, bewegungen_kopf.create_user As create_user, bewegungen_kopf.create_time As create_time, bewegungen_kopf.edit_user As edit_user, bewegungen_kopf.edit_time As edit_time, bewegungen_kopf.userfield1 As userfield1, bewegungen_kopf.userfield2 As userfield2, bewegungen_kopf.userfield3 As userfield3 FROM bewegungen INNER JOIN bewegungen_kopf On bewegungen_kopf.key = bewegungen.bewegungen_kopf_key INNER JOIN tauschpartner On tauschpartner.key = bewegungen_kopf.tp{1}_key INNER JOIN ladungstraeger On ladungstraeger.key = bewegungen.lt_key LEFT JOIN validated On validated.key = bewegungen.valid_key WHERE bewegungen_kopf.tp{0}_key In (" & mainkeys & ") And bewegungen_kopf.tp{1}_key In (" & tp_keys & ") And bewegungen.lt_key In (" & lt_keys & ")" & filterdatumab & filterdatumbis & filterfelder, row1, row2)
+            q &= String.Format("Select bewegungen_kopf.lock As lock, bewegungen.key As key, bewegungen_kopf_key As kopf_key, bewegungen_kopf.zeit As zeit, tp{0}_lt As ""Eingang"", tp{0}_lt_multi As ""Eingang_multifaktor"", tp{1}_lt As ""Ausgang"", tp{1}_lt_multi As ""Ausgang_multifaktor"", ladungstraeger.kurzbez As lt_kurzbez, ladungstraeger.bez1 As lt_bez1, ladungstraeger.bez2 As lt_bez2, tauschpartner.kurzbez As tp_kurzbez, tauschpartner.bez1 As tp_bez1, tauschpartner.bez2 As tp_bez2, tauschpartner.strasse As tp_strasse, tauschpartner.land As tp_land, tauschpartner.plz As tp_plz, tauschpartner.ort As tp_ort, valid_key, validated.create_user As validated_create_user, validated.create_time As validated_create_time, validated.bemerkung As validated_bemerkung, bewegungen_kopf.text As text, bewegungen_kopf.belegnr As belegnr, bewegungen.bemerkung As bemerkung, bewegungen_kopf.create_user As create_user, bewegungen_kopf.create_time As create_time, bewegungen_kopf.edit_user As edit_user, bewegungen_kopf.edit_time As edit_time, bewegungen_kopf.userfield1 As userfield1, bewegungen_kopf.userfield2 As userfield2, bewegungen_kopf.userfield3 As userfield3 FROM bewegungen INNER JOIN bewegungen_kopf On bewegungen_kopf.key = bewegungen.bewegungen_kopf_key INNER JOIN tauschpartner On tauschpartner.key = bewegungen_kopf.tp{1}_key INNER JOIN ladungstraeger On ladungstraeger.key = bewegungen.lt_key LEFT JOIN validated On validated.key = bewegungen.valid_key WHERE bewegungen_kopf.tp{0}_key In (" & mainkeys & ") And bewegungen_kopf.tp{1}_key In (" & tp_keys & ") And bewegungen.lt_key In (" & lt_keys & ")" & filterdatumab & filterdatumbis & filterfelder, row1, row2)
             q &= IIf(i = 1, " UNION ", "")
         Next
         Return q

@@ -6,9 +6,10 @@ Public Class PartnersTests
     Private Shared DBFile As String
 
     ''' <summary>
-    ''' Shows the main window and connects it to a new SQLite database, as the program does.
+    ''' Shows the main window and connects it to a new SQLite (or PostgreSQL) database, as the
+    ''' program does.
     ''' </summary>
-    Private Shared Function OpenMain() As frmMain
+    Private Shared Function OpenMain(Optional PostgreSQL As Boolean = False) As frmMain
         TestEnv.Init()
         FormHandlers("frmTip") = Sub(t) t.Close()
         Dim f As frmMain = Palettenkonto_v3.My.MyProject.Forms.frmMain
@@ -21,7 +22,14 @@ Public Class PartnersTests
             Application.DoEvents()
             Threading.Thread.Sleep(10)
         Loop
-        DBFile = TestEnv.NewSQLiteDB()
+        If PostgreSQL Then
+            Dim name As String = "pkt3test_" & Guid.NewGuid.ToString("N")
+            Dim port As String = If(Environment.GetEnvironmentVariable("PKT3_PGPORT"), "55433")
+            Assert.Equal("", New clsDBPostgreSQL(name, "127.0.0.1", port, "postgres", "").DBCreate)
+            Assert.True(ConnectToDatabase(clsDatenbank.DBTypes.PostgreSQL, name, "127.0.0.1", port, "postgres", ""))
+        Else
+            DBFile = TestEnv.NewSQLiteDB()
+        End If
         f.SetDbStatus(True)
         Application.DoEvents()
         Return f
@@ -439,6 +447,46 @@ Public Class PartnersTests
             Application.DoEvents()
             Assert.Equal(50L, CLng(f.grdKontoSumme.Rows(0).Cells("Bestand").Value))
             Assert.Equal(60L, CLng(f.grdKontoSumme.Rows(0).Cells("minvalue").Value))
+            Assert.Equal(Color.Red, f.grdKontoSumme.Rows(0).Cells("Bestand").Style.BackColor)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AccountViewAndStockOnPostgreSQL()
+        Dim f As frmMain = OpenMain(PostgreSQL:=True)
+        Try
+            NewTP(f, "A", "Partner A")
+            NewTP(f, "B", "Partner B")
+            NewLT(f, "EPAL", "Europalette")
+            Dim a As Integer = KeyOf("tauschpartner", "A"), b As Integer = KeyOf("tauschpartner", "B")
+            Dim l As Integer = KeyOf("ladungstraeger", "EPAL")
+            Book(a, b, l, #6/1/2020#, 30, 10)
+            f.dtpabdatum.Value = #5/1/2020#
+            f.cb_abdatum.Checked = True
+            f.grdTauschpartner.CurrentCell = RowOf(f.grdTauschpartner, a).Cells("kurzbez")
+            f.btnmakemain.PerformClick()
+            f.grdTauschpartner.SelectAll()
+            Application.DoEvents()
+            Assert.Equal(1, f.grdKonto.Rows.Count)
+            Assert.Equal(10L, CLng(f.grdKontosummebetween.Rows(0).Cells("Ausgang").Value))
+            Assert.Equal(30L, CLng(f.grdKonto.Rows(0).Cells("Eingang").Value))
+            Assert.Equal(ml.getML("grdKontoColumnltinput"), f.grdKonto.Columns("Eingang").HeaderText)
+            Dim sum As DataGridView = f.grdKontoSumme
+            Assert.Equal(20L, CLng(sum.Rows(0).Cells("Saldo").Value))
+            ' stock 50 typed: the opening stock kept is 50 - 30 + 10, and 50 shows after a refresh
+            sum.CurrentCell = sum.Rows(0).Cells("Bestand")
+            sum.EditingControl.Text = "50"
+            sum.EndEdit()
+            Assert.Equal(30L, CLng(Scalar("SELECT value FROM bestand WHERE tp_key = " & a & " AND lt_key = " & l)))
+            sum.CurrentCell = sum.Rows(0).Cells("minvalue")
+            sum.EditingControl.Text = "60"
+            sum.EndEdit()
+            f.btnmakemain.PerformClick()
+            f.grdTauschpartner.SelectAll()
+            Application.DoEvents()
+            Assert.Equal(50L, CLng(f.grdKontoSumme.Rows(0).Cells("Bestand").Value))
             Assert.Equal(Color.Red, f.grdKontoSumme.Rows(0).Cells("Bestand").Style.BackColor)
         Finally
             f.Close()
