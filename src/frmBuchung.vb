@@ -25,6 +25,8 @@ Public Class frmBuchung
     Private CalendarOpen As Boolean = False
     '-- Images of transport-units --
     Private lt_images As DataTable
+    '-- Head the input fields are bound to --
+    Private BuchungSource As New BindingSource
 #Region "Form Methods"
     Private Sub frmBuchung_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         ml.Language_Set(Me)
@@ -107,29 +109,25 @@ Public Class frmBuchung
 #Region "Bind field to properties"
     Private Sub BindInputFieldsToBuchung()
         '-- Databindung Eingabefelder mit Klasse --
+        ' The fields are bound once to BuchungSource; a page switch only hands it the other head.
+        ' (Under Mono a cleared binding stays attached and writes into the old head.)
+        BuchungSource.DataSource = buchung(page)
+        If dtpdatum.DataBindings.Count > 0 Then Exit Sub
         '-- zeit --
-        dtpdatum.DataBindings.Clear()
         ' Both pickers bind to the same zeit property, one showing the date part and one the time
-        ' part. Each binding is cleared first because this method runs again on every page switch,
-        ' and binding the same control property twice throws.
-        dtpdatum.DataBindings.Add("Value", buchung(page), "zeit", True, DataSourceUpdateMode.OnPropertyChanged)
-        dtpzeit.DataBindings.Clear()
-        dtpzeit.DataBindings.Add("Value", buchung(page), "zeit", True, DataSourceUpdateMode.OnPropertyChanged)
+        ' part.
+        dtpdatum.DataBindings.Add("Value", BuchungSource, "zeit", True, DataSourceUpdateMode.OnPropertyChanged)
+        dtpzeit.DataBindings.Add("Value", BuchungSource, "zeit", True, DataSourceUpdateMode.OnPropertyChanged)
         '-- belegnr --
-        tbbelegnr.DataBindings.Clear()
-        tbbelegnr.DataBindings.Add("Text", buchung(page), "belegnr", True, DataSourceUpdateMode.OnPropertyChanged)
+        tbbelegnr.DataBindings.Add("Text", BuchungSource, "belegnr", True, DataSourceUpdateMode.OnPropertyChanged)
         '-- text --
-        tbtext.DataBindings.Clear()
-        tbtext.DataBindings.Add("Text", buchung(page), "text", True, DataSourceUpdateMode.OnPropertyChanged)
+        tbtext.DataBindings.Add("Text", BuchungSource, "text", True, DataSourceUpdateMode.OnPropertyChanged)
         '-- userfield1 --
-        cbuserfield1.DataBindings.Clear()
-        cbuserfield1.DataBindings.Add("Text", buchung(page), "userfield1", True, DataSourceUpdateMode.OnPropertyChanged)
+        cbuserfield1.DataBindings.Add("Text", BuchungSource, "userfield1", True, DataSourceUpdateMode.OnPropertyChanged)
         '-- userfield2 --
-        cbuserfield2.DataBindings.Clear()
-        cbuserfield2.DataBindings.Add("Text", buchung(page), "userfield2", True, DataSourceUpdateMode.OnPropertyChanged)
+        cbuserfield2.DataBindings.Add("Text", BuchungSource, "userfield2", True, DataSourceUpdateMode.OnPropertyChanged)
         '-- userfield3 --
-        cbuserfield3.DataBindings.Clear()
-        cbuserfield3.DataBindings.Add("Text", buchung(page), "userfield3", True, DataSourceUpdateMode.OnPropertyChanged)
+        cbuserfield3.DataBindings.Add("Text", BuchungSource, "userfield3", True, DataSourceUpdateMode.OnPropertyChanged)
     End Sub
 #End Region
 #Region "Discard editing  buchungInfo for validated transaction"
@@ -699,12 +697,16 @@ Public Class frmBuchung
 #End Region
 #Region "Date"
     Private Sub dtpdatum_ValueChanged(ByVal sender As System.Object, ByVal e As EventArgs) Handles dtpdatum.ValueChanged
+        ' Both pickers show zeit, so each takes the other's new value (Mono doesn't refresh a
+        ' binding when another one changed the property).
+        dtpzeit.Value = dtpdatum.Value
         ' Picking a day in the open calendar dropdown must not trigger DatePartJump. CalendarOpen
         ' is set by DropDown and cleared by CloseUp.
         If CalendarOpen = True Then Exit Sub
         DatePartJump(dtpdatum)
     End Sub
     Private Sub dtpzeit_ValueChanged(ByVal sender As System.Object, ByVal e As EventArgs) Handles dtpzeit.ValueChanged
+        dtpdatum.Value = dtpzeit.Value
         DatePartJump(dtpzeit)
     End Sub
 #End Region

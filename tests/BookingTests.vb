@@ -147,7 +147,9 @@ Public Class BookingTests
                 b.tbbelegnr.Text = "B-1"
                 b.tbtext.Text = "Text 1"
                 b.cbuserfield1.Text = "U1"
-                b.dtpdatum.Value = zeit
+                ' the date picked first, then the time in the time field, which keeps its own date
+                b.dtpdatum.Value = zeit.Date
+                b.dtpzeit.Value = b.dtpzeit.Value.Date.Add(zeit.TimeOfDay)
                 b.btnok.PerformClick()
             End Sub
             Main.btntransact.PerformClick()
@@ -185,7 +187,8 @@ Public Class BookingTests
     Public Sub ChainBookingSavesBothPagesMirrored()
         Open()
         Try
-            Database.SystemSet("DiscreteTransactionFields", "belegnr|", Nothing)
+            ' text goes along the chain, belegnr stays each page's own
+            Database.SystemSet("DiscreteTransactionFields", "text|", Nothing)
             SelectRows(Main.grdTauschpartner, "key", TP(0))
             Main.btnmakemain.PerformClick()
             SelectRows(Main.grdTauschpartner, "key", TP(1))
@@ -203,13 +206,15 @@ Public Class BookingTests
                 b.btnchainforward.PerformClick()
                 pages.Add(b.lblTP1.Text.Split(vbCr)(0) & "-" & b.lblTP2.Text.Split(vbCr)(0) & ":" & b.btnok.Visible)
                 Assert.Equal({8, 0}, {b.buchung(1).bewegungen(0).tp1_lt, b.buchung(1).bewegungen(0).tp2_lt})
-                Assert.Equal("K-7", b.tbbelegnr.Text)
-                Assert.Equal("", b.tbtext.Text)
+                Assert.Equal("", b.tbbelegnr.Text)
+                Assert.Equal("page 0", b.tbtext.Text)
+                b.tbtext.Text = "page 1"
                 b.btnok.PerformClick()
             End Sub
             Main.btntransact.PerformClick()
             Assert.Equal({"TP0-TP1:False", "TP0-TP2:True"}, pages)
-            Assert.Equal(2, Count("SELECT COUNT(*) FROM bewegungen_kopf WHERE belegnr = 'K-7'"))
+            Assert.Equal(1, Count("SELECT COUNT(*) FROM bewegungen_kopf WHERE belegnr = 'K-7' AND text = 'page 0'"))
+            Assert.Equal(1, Count("SELECT COUNT(*) FROM bewegungen_kopf WHERE belegnr = '' AND text = 'page 1'"))
             ' TP0 gave 8 to TP1 and got them back from TP2.
             Assert.Equal({-8, 8, -8}, {Saldo(TP(0), TP(1), LT(0)), Saldo(TP(0), TP(2), LT(0)), Saldo(TP(2), TP(0), LT(0))})
             Assert.Equal(0, Database.ChainKey)
