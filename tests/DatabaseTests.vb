@@ -173,7 +173,7 @@ Public Class DatabaseTests
         Assert.Equal("Köln", back.tp1.ort)
         Assert.Equal(12, back.bewegungen(0).tp1_lt)
         Assert.Equal(5, back.bewegungen(0).tp2_lt)
-        Assert.Equal(CInt(lt.key) & "|-7", Dump("SELECT lt_key, Saldo FROM (" & GetKontoSaldoSQL(tp2.key, tp1.key, lt.key, "") & ") AS s"))
+        Assert.Equal(CInt(lt.key) & "|-7", Dump("SELECT lt_key, ""Saldo"" FROM (" & GetKontoSaldoSQL(tp2.key, tp1.key, lt.key, "") & ") AS s"))
 
         ' Compress runs VACUUM ANALYZE here.
         Database.ServiceRun()
