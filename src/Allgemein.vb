@@ -152,22 +152,26 @@ Module Allgemein
     ''' </summary>
     Public Sub Fill_Userfield(ByVal UserfieldNo As Integer, ByVal ES As clsEinstellungenDB, ByVal cb As ComboBox, ByVal tp1_key As Integer, ByVal tp2_key As Integer)
         Dim strSQL As String = ""
+        Dim Parameters As New Dictionary(Of String, Object)
         Select Case ES.Userfield_FillType(UserfieldNo)
             Case clsEinstellungenDB.UserfieldFillTypes.AutoFill
                 strSQL = "SELECT DISTINCT userfield" & UserfieldNo & " AS value FROM bewegungen_kopf WHERE userfield" & UserfieldNo & " <> ''"
                 If ES.Userfield_AutofillType(UserfieldNo) = clsEinstellungenDB.UserfieldAutoFillTypes.FillFromTP AndAlso (tp1_key <> 0 Or tp2_key <> 0) Then
-                    strSQL &= " AND (tp1_key IN (" & tp1_key & ", " & tp2_key & ") OR tp2_key IN (" & tp1_key & ", " & tp2_key & "))"
+                    strSQL &= " AND (tp1_key IN (@tp1_key, @tp2_key) OR tp2_key IN (@tp1_key, @tp2_key))"
+                    Parameters.Add("@tp1_key", tp1_key)
+                    Parameters.Add("@tp2_key", tp2_key)
                 End If
                 strSQL &= " ORDER BY value"
             Case clsEinstellungenDB.UserfieldFillTypes.Userlist
-                strSQL = "SELECT value FROM userlist WHERE userfield_number = " & UserfieldNo & " ORDER BY value"
+                strSQL = "SELECT value FROM userlist WHERE userfield_number = @userfield_number ORDER BY value"
+                Parameters.Add("@userfield_number", UserfieldNo)
         End Select
         Dim Text As String = cb.Text
         cb.DataSource = Nothing
         cb.Items.Clear()
         If strSQL <> "" Then
             cb.DisplayMember = "value"
-            cb.DataSource = Database.DBSpecial.GetDataset(strSQL, False).Tables("table")
+            cb.DataSource = Database.DBSpecial.GetDataset(strSQL, Parameters).Tables("table")
         End If
         cb.DropDownStyle = IIf(ES.Userfield_FillFromSelection(UserfieldNo), ComboBoxStyle.DropDownList, ComboBoxStyle.DropDown)
         cb.SelectedIndex = -1

@@ -10,6 +10,11 @@ Public Interface IDBSpecial
     Function TestConnection() As String
     Overloads Function GetDataset(stm As String, Optional SubpressPostgreNestedLoops As Boolean = False) As DataSet
     ''' <summary>
+    ''' GetDataset for a statement with parameters: their names as the statement spells them
+    ''' (@name), with their values.
+    ''' </summary>
+    Overloads Function GetDataset(stm As String, Parameters As Dictionary(Of String, Object)) As DataSet
+    ''' <summary>
     ''' Last_insert_key is ByRef, so an implementation can hand a key back through it; -1 is its
     ''' default.
     ''' </summary>

@@ -148,12 +148,21 @@ Public Class clsDBPostgreSQL
 
     Function GetDataset(ByVal stm As String, Optional ByVal SubpressPostgreNestedLoops As Boolean = False) As DataSet Implements IDBSpecial.GetDataset
 
+        If SubpressPostgreNestedLoops Then stm = "SET enable_nestloop = false; " + stm + "; SET enable_nestloop = true;"
+        Return GetDataset(stm, New Dictionary(Of String, Object))
+
+    End Function
+
+    Function GetDataset(ByVal stm As String, ByVal Parameters As Dictionary(Of String, Object)) As DataSet Implements IDBSpecial.GetDataset
+
         Try
             Dim ds As New DataSet
             DBConnection.Open()
 
-            If SubpressPostgreNestedLoops Then stm = "SET enable_nestloop = false; " + stm + "; SET enable_nestloop = true;"
             Using DB As NpgsqlDataAdapter = New NpgsqlDataAdapter(stm, constring)
+                For Each p As KeyValuePair(Of String, Object) In Parameters
+                    DB.SelectCommand.Parameters.AddWithValue(p.Key, p.Value)
+                Next
                 DB.Fill(ds, "table")
             End Using
             DBConnection.Close()

@@ -86,12 +86,18 @@ Public Class clsDBSQLite
     End Function
 
     Public Function GetDataset(ByVal stm As String, Optional ByVal SubpressPostgreNestedLoops As Boolean = False) As DataSet Implements IDBSpecial.GetDataset
+        Return GetDataset(stm, New Dictionary(Of String, Object))
+    End Function
+    Public Function GetDataset(ByVal stm As String, ByVal Parameters As Dictionary(Of String, Object)) As DataSet Implements IDBSpecial.GetDataset
         Dim ds As DataSet
 
         Try
             ds = New DataSet()
             DBConnection.Open()
             Using da As New SQLiteDataAdapter(stm, constring())
+                For Each p As KeyValuePair(Of String, Object) In Parameters
+                    da.SelectCommand.Parameters.AddWithValue(p.Key, p.Value)
+                Next
                 da.Fill(ds, "table")
             End Using
             DBConnection.Close()

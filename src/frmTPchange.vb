@@ -57,18 +57,21 @@ Public Class frmTPchange
     ''' </summary>
     Private Sub grdTP_Fill()
         Dim Sql As String = "SELECT key, kurzbez, bez1, ort FROM tauschpartner WHERE killed = 0" & _
-            " AND key NOT IN (" & CInt(TPKey_forbidden_1) & ", " & CInt(TPKey_forbidden_2) & ")"
-        Dim filtertext As String = SQLConform(Trim(tbfilter.Text.ToLower))
+            " AND key NOT IN (@forbidden_1, @forbidden_2)"
+        Dim Parameters As New Dictionary(Of String, Object) From {{"@forbidden_1", CInt(TPKey_forbidden_1)}, {"@forbidden_2", CInt(TPKey_forbidden_2)}}
+        Dim filtertext As String = Trim(tbfilter.Text.ToLower)
         If Not filtertext = "" Then
-            Sql &= " AND (lower(kurzbez) LIKE '%" & filtertext & "%' OR lower(bez1) LIKE '%" & filtertext & "%' OR lower(ort) LIKE '%" & filtertext & "%')"
+            Sql &= " AND (lower(kurzbez) LIKE @filter OR lower(bez1) LIKE @filter OR lower(ort) LIKE @filter)"
+            Parameters.Add("@filter", "%" & filtertext & "%")
         End If
         If Not IsNothing(cbgroup.SelectedItem) AndAlso Not cbgroup.SelectedItem.key = 0 Then
-            Sql &= " AND key IN (SELECT type_key FROM grouprelations WHERE type = 'tp' AND group_key = " & CInt(cbgroup.SelectedItem.key) & ")"
+            Sql &= " AND key IN (SELECT type_key FROM grouprelations WHERE type = 'tp' AND group_key = @group_key)"
+            Parameters.Add("@group_key", CInt(cbgroup.SelectedItem.key))
         End If
         Sql &= " ORDER BY kurzbez ASC"
 
         With grdTP
-            .DataSource = Database.DBSpecial.GetDataset(Sql, False).Tables("table")
+            .DataSource = Database.DBSpecial.GetDataset(Sql, Parameters).Tables("table")
             .Columns("key").Visible = False
             .Columns("kurzbez").HeaderText = ml.getML("grdTPColumnKurzbez")
             .Columns("bez1").HeaderText = ml.getML("grdTPColumnBez1")

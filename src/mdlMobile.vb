@@ -45,12 +45,12 @@ Module mdlMobile
             buchung.tp1.Load(CInt(kopf("tp1_key")))
             buchung.tp2.Load(CInt(kopf("tp2_key")))
 
-            sql = "SELECT * FROM mobil_bewegungen WHERE bewegungen_kopf_key = " & buchung.mobile_key & " AND session_id = '" & SQLConform(buchung.mobile_session_id) & "'"
-            dtPos = Database.DBSpecial.GetDataset(sql).Tables("table")
+            sql = "SELECT * FROM mobil_bewegungen WHERE bewegungen_kopf_key = @kopf_key AND session_id = @session_id"
+            dtPos = Database.DBSpecial.GetDataset(sql, New Dictionary(Of String, Object) From {{"@kopf_key", buchung.mobile_key}, {"@session_id", buchung.mobile_session_id}}).Tables("table")
             For Each pos As DataRow In dtPos.Rows
                 ' Carriers likewise: only those a booking can choose (killed = 0).
-                sql = "SELECT key FROM ladungstraeger WHERE killed = 0 AND key = " & CInt(pos("lt_key"))
-                If Database.DBSpecial.GetDataset(sql).Tables("table").Rows.Count = 0 Then Fehler &= " " & ml.getML("mobilelog005", pos("lt_key").ToString)
+                sql = "SELECT key FROM ladungstraeger WHERE killed = 0 AND key = @lt_key"
+                If Database.DBSpecial.GetDataset(sql, New Dictionary(Of String, Object) From {{"@lt_key", CInt(pos("lt_key"))}}).Tables("table").Rows.Count = 0 Then Fehler &= " " & ml.getML("mobilelog005", pos("lt_key").ToString)
                 buchung.AddBewegung(0, CInt(pos("lt_key")), CInt(pos("tp1_lt")), CInt(pos("tp1_lt_multi")), CInt(pos("tp2_lt")), CInt(pos("tp2_lt_multi")), pos("bemerkung").ToString)
             Next
             If Fehler = "" And Not buchung.IsThereAnyBewegung Then Fehler = " " & ml.getML("mobilelog006")

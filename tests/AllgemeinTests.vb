@@ -65,6 +65,41 @@ Public Class AllgemeinTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The list of a user field on PostgreSQL (the booking dialog's tests run on SQLite): earlier
+    ''' values of bookings with either partner, or its user list.
+    ''' </summary>
+    <Fact>
+    Public Sub UserfieldListFromThePartnersBookingsOrTheUserListOnPostgreSQL()
+        NewPostgreSQLDB()
+        Dim tp(3) As Integer
+        For i As Integer = 0 To 3
+            Dim p As New clsTauschpartner With {.kurzbez = "TP" & i, .bez1 = "TP" & i}
+            Assert.True(p.Update())
+            tp(i) = CInt(p.key)
+        Next
+        Dim lt As New clsLadungstraeger With {.kurzbez = "LT", .bez1 = "LT"}
+        Assert.True(lt.Update())
+        For Each b As clsBuchung In {New clsBuchung(tp(0), tp(1), Now) With {.userfield1 = "KST 1"}, New clsBuchung(tp(2), tp(0), Now) With {.userfield1 = "KST 2"}, New clsBuchung(tp(2), tp(3), Now) With {.userfield1 = "KST 3"}}
+            b.AddBewegung(0, CInt(lt.key), 1, 1, 0, 1, "")
+            Assert.True(b.UpdateComplete())
+        Next
+        Database.DBSpecial.ExecuteNonQuery("INSERT INTO userlist (userfield_number, value) VALUES (2, 'Fahrer A')")
+        Database.DBSpecial.ExecuteNonQuery("INSERT INTO userlist (userfield_number, value) VALUES (1, 'Feld 1')")
+        Dim es As New clsEinstellungenDB
+        es.Userfield_FillType(1) = clsEinstellungenDB.UserfieldFillTypes.AutoFill
+        es.Userfield_AutofillType(1) = clsEinstellungenDB.UserfieldAutoFillTypes.FillFromTP
+        es.Userfield_FillType(2) = clsEinstellungenDB.UserfieldFillTypes.Userlist
+        Using f As New Form
+            Dim cb As New ComboBox
+            f.Controls.Add(cb)
+            Fill_Userfield(1, es, cb, tp(0), tp(1))
+            Assert.Equal({"KST 1", "KST 2"}, cb.Items.Cast(Of DataRowView).Select(Function(r) r("value").ToString))
+            Fill_Userfield(2, es, cb, tp(0), tp(1))
+            Assert.Equal({"Fahrer A"}, cb.Items.Cast(Of DataRowView).Select(Function(r) r("value").ToString))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub LicenceTextIsRefused()
         TestEnv.Init()

@@ -439,11 +439,7 @@ Public Class BookingTests
 
     <Fact>
     Public Sub NewBookingWithoutCarrierOnPostgreSQL()
-        TestEnv.Init()
-        Dim name As String = "pkt3test_" & Guid.NewGuid.ToString("N")
-        Dim port As String = If(Environment.GetEnvironmentVariable("PKT3_PGPORT"), "55433")
-        Assert.Equal("", New clsDBPostgreSQL(name, "127.0.0.1", port, "postgres", "").DBCreate)
-        Assert.True(ConnectToDatabase(clsDatenbank.DBTypes.PostgreSQL, name, "127.0.0.1", port, "postgres", ""))
+        TestEnv.NewPostgreSQLDB()
         AddPartnersAndCarriers()
         ' As Buchung_New hands over a booking when no carrier is selected.
         Dim dlg As frmBuchung = Palettenkonto_v3.My.MyProject.Forms.frmBuchung

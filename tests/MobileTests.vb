@@ -39,9 +39,9 @@ Public Class MobileTests
         Palettenkonto_v3.My.MyProject.Forms.frmMain.MnumobileimportToolStripMenuItem.PerformClick()
     End Sub
 
-    <Fact>
-    Public Sub ImportTurnsHeadsWithLinesIntoBookings()
-        TestEnv.NewSQLiteDB()
+    <Theory, InlineData(False), InlineData(True)>
+    Public Sub ImportTurnsHeadsWithLinesIntoBookings(PostgreSQL As Boolean)
+        If PostgreSQL Then TestEnv.NewPostgreSQLDB() Else TestEnv.NewSQLiteDB()
         Dim a As Integer = NewTP("A"), b As Integer = NewTP("B"), c As Integer = NewTP("C")
         Dim l1 As Integer = NewLT("L1"), l2 As Integer = NewLT("L2")
         MobileHead(7, "s1", a, b, "M-1", {l1, 5, 1, 0, 1}, {l2, 0, 1, 3, 2})

@@ -23,10 +23,7 @@ Public Class PartnersTests
             Threading.Thread.Sleep(10)
         Loop
         If PostgreSQL Then
-            Dim name As String = "pkt3test_" & Guid.NewGuid.ToString("N")
-            Dim port As String = If(Environment.GetEnvironmentVariable("PKT3_PGPORT"), "55433")
-            Assert.Equal("", New clsDBPostgreSQL(name, "127.0.0.1", port, "postgres", "").DBCreate)
-            Assert.True(ConnectToDatabase(clsDatenbank.DBTypes.PostgreSQL, name, "127.0.0.1", port, "postgres", ""))
+            TestEnv.NewPostgreSQLDB()
         Else
             DBFile = TestEnv.NewSQLiteDB()
         End If

@@ -147,9 +147,9 @@ Public Class TPchangeTests
         main.Close()
     End Sub
 
-    <Fact>
-    Public Sub ListNarrowsByGroupAndText_OkNeedsARow()
-        NewSQLiteDB()
+    <Theory, InlineData(False), InlineData(True)>
+    Public Sub ListNarrowsByGroupAndText_OkNeedsARow(PostgreSQL As Boolean)
+        If PostgreSQL Then NewPostgreSQLDB() Else NewSQLiteDB()
         Dim a As Integer = NewTP("Alpha"), b As Integer = NewTP("Beta"), c As Integer = NewTP("Gamma"), d As Integer = NewTP("O'Neil")
         Dim groups As New clsGruppeWithGroups(Elementtypes.tp)
         groups.Add("Nord")

@@ -107,4 +107,16 @@ Public Module TestEnv
         Assert.True(ConnectToDatabase(clsDatenbank.DBTypes.SQLite, file))
         Return file
     End Function
+
+    ''' <summary>
+    ''' The same on PostgreSQL: a new database on the test server (127.0.0.1, port PKT3_PGPORT).
+    ''' </summary>
+    Public Function NewPostgreSQLDB() As String
+        Init()
+        Dim name As String = "pkt3test_" & Guid.NewGuid.ToString("N")
+        Dim port As String = If(Environment.GetEnvironmentVariable("PKT3_PGPORT"), "55433")
+        Assert.Equal("", New clsDBPostgreSQL(name, "127.0.0.1", port, "postgres", "").DBCreate)
+        Assert.True(ConnectToDatabase(clsDatenbank.DBTypes.PostgreSQL, name, "127.0.0.1", port, "postgres", ""))
+        Return name
+    End Function
 End Module
