@@ -22,7 +22,7 @@ Public Class SetupListFromTabControl
 
         Dim collT As TabControl.TabPageCollection = mSourceTab.TabPages
         ' Columns are generated from TabPage properties, and only Text and BackgroundImage stay
-        ' visible.
+        ' visible (BackgroundImage only as an image column: Mono makes it a text column).
         lstEinstellungen.DataSource = collT
         With lstEinstellungen
             .ColumnHeadersVisible = False
@@ -39,7 +39,7 @@ Public Class SetupListFromTabControl
                     .Columns(i).DisplayIndex = 1
                     ' The rest of the width: .NET fills it, Mono keeps a fill column's width as set.
                     .Columns(i).Width = .ClientSize.Width - 5
-                ElseIf .Columns(i).DataPropertyName = "BackgroundImage" Then
+                ElseIf .Columns(i).DataPropertyName = "BackgroundImage" AndAlso TypeOf .Columns(i) Is DataGridViewImageColumn Then
                     .Columns(i).DisplayIndex = 0
                     ' The least width (MinimumWidth 5): Mono throws below it, where .NET raises it.
                     .Columns(i).Width = 5

@@ -55,8 +55,9 @@ Partial Public Class frmEinstellungenDB
 
         'Tab General
         Me.lblDBIntervallInfo.DataBindings.Add("Text", tmpEinstellungen, "DBcheckIntervall", True, DataSourceUpdateMode.OnPropertyChanged)
-        ' The label and this control share DBcheckIntervall with OnPropertyChanged, so the label
-        ' follows the slider while it moves.
+        ' The label and this control share DBcheckIntervall with OnPropertyChanged; the label
+        ' follows the slider while it moves through tbDBIntervall_ValueChanged (Mono doesn't
+        ' refresh the label's binding).
         Me.tbDBIntervall.DataBindings.Add("Value", tmpEinstellungen, "DBcheckIntervall", True, DataSourceUpdateMode.OnPropertyChanged)
         Me.cb_saldocalc.DataBindings.Add("Checked", tmpEinstellungen, "SaldoCalc", True, DataSourceUpdateMode.OnPropertyChanged)
         Me.tb_DBIP.DataBindings.Add("Text", tmpEinstellungen, "DBIP", True, DataSourceUpdateMode.OnPropertyChanged)

@@ -6,6 +6,10 @@ Partial Public Class frmEinstellungenDB
         Me.Close()
     End Sub
 
+    Private Sub tbDBIntervall_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles tbDBIntervall.ValueChanged
+        lblDBIntervallInfo.Text = tbDBIntervall.Value.ToString
+    End Sub
+
     Private Sub tabSetup_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles tabSetup.SelectedIndexChanged
         ' Mobile users are loaded only when their tab is opened, with empty filters.
         If tabSetup.SelectedTab.Name = "_setupMobile" Then

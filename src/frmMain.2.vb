@@ -373,9 +373,9 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Widths follow the panel width. For example, a 300 px panel gives the button 220 px and the
-    ''' filter boxes 211 px.
+    ''' filter boxes 211 px. The inner containers count too: Mono lays them out after SplitContainer6.
     ''' </summary>
-    Private Sub SplitContainer6_SizeChanged(sender As Object, e As EventArgs) Handles SplitContainer6.SizeChanged
+    Private Sub SplitContainer6_SizeChanged(sender As Object, e As EventArgs) Handles SplitContainer6.SizeChanged, SplitContainer9.SizeChanged, SplitContainer8.SizeChanged
         btnmakemain.Width = SplitContainer9.Panel1.Width - 80
         tbFilterTP.Width = SplitContainer9.Panel1.Width - 89
         cb_groupTP.Width = SplitContainer9.Panel1.Width - 89

@@ -159,6 +159,9 @@ Public Class DBSettingsTests
         Dim letter As New KeyPressEventArgs("a"c), digit As New KeyPressEventArgs("7"c)
         Dialog(Sub(d)
                    d.tbDBIntervall.Value = 35
+                   Assert.Equal("35", d.lblDBIntervallInfo.Text)
+                   ' the page list shows the names, and images only in an image column
+                   Assert.All(d.SetupListFromTabControl1.lstEinstellungen.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible AndAlso c.DataPropertyName <> "Text"), Sub(c) Assert.IsType(Of DataGridViewImageColumn)(c))
                    d.cb_saldocalc.Checked = True
                    d.tb_DBIP.Text = "127.0.0.1"
                    Raise(d.tb_DBPort, "OnKeyPress", letter)

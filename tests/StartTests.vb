@@ -9,6 +9,8 @@ Public Class StartTests
         Assert.StartsWith("Das Palettenkonto 3.0.6", f.Text)
         Assert.Equal(ml.getML("mnudatabase"), f.MnudatabaseToolStripMenuItem.Text)
         Assert.NotEqual("mnudatabase", f.MnudatabaseToolStripMenuItem.Text)
+        ' the search fields, group boxes and main-account button follow their panels' widths
+        Assert.All(New Control() {f.tbFilterTP, f.cb_groupTP, f.btnmakemain, f.tbFilterLT, f.cb_groupLT}, Sub(c) Assert.True(c.Width > 100, c.Name))
         f.Close()
     End Sub
 End Class
