@@ -409,9 +409,13 @@ Public Class PartnersTests
         End Try
     End Sub
 
-    <Fact>
-    Public Sub OpeningStockAndReorderLevelKept()
-        Dim f As frmMain = OpenMain()
+    ''' <summary>
+    ''' The account lines, sums, opening stock and reorder level, on both engines (PostgreSQL
+    ''' returns column names in the case the queries quote them).
+    ''' </summary>
+    <Theory, InlineData(False), InlineData(True)>
+    Public Sub AccountLinesOpeningStockAndReorderLevelKept(PostgreSQL As Boolean)
+        Dim f As frmMain = OpenMain(PostgreSQL)
         Try
             NewTP(f, "A", "Partner A")
             NewTP(f, "B", "Partner B")
@@ -419,11 +423,18 @@ Public Class PartnersTests
             Dim a As Integer = KeyOf("tauschpartner", "A"), b As Integer = KeyOf("tauschpartner", "B")
             Dim l As Integer = KeyOf("ladungstraeger", "EPAL")
             Book(a, b, l, #6/1/2020#, 30, 10)
+            f.dtpabdatum.Value = #5/1/2020#
+            f.cb_abdatum.Checked = True
             f.grdTauschpartner.CurrentCell = RowOf(f.grdTauschpartner, a).Cells("kurzbez")
             f.btnmakemain.PerformClick()
             f.grdTauschpartner.SelectAll()
             Application.DoEvents()
+            Assert.Equal(1, f.grdKonto.Rows.Count)
+            Assert.Equal(30L, CLng(f.grdKonto.Rows(0).Cells("Eingang").Value))
+            Assert.Equal(ml.getML("grdKontoColumnltinput"), f.grdKonto.Columns("Eingang").HeaderText)
+            Assert.Equal(10L, CLng(f.grdKontosummebetween.Rows(0).Cells("Ausgang").Value))
             Dim sum As DataGridView = f.grdKontoSumme
+            Assert.Equal(20L, CLng(sum.Rows(0).Cells("Saldo").Value))
 
             ' stock 50 typed: the opening stock kept is 50 - 30 + 10
             sum.CurrentCell = sum.Rows(0).Cells("Bestand")
@@ -444,46 +455,6 @@ Public Class PartnersTests
             Application.DoEvents()
             Assert.Equal(50L, CLng(f.grdKontoSumme.Rows(0).Cells("Bestand").Value))
             Assert.Equal(60L, CLng(f.grdKontoSumme.Rows(0).Cells("minvalue").Value))
-            Assert.Equal(Color.Red, f.grdKontoSumme.Rows(0).Cells("Bestand").Style.BackColor)
-        Finally
-            f.Close()
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub AccountViewAndStockOnPostgreSQL()
-        Dim f As frmMain = OpenMain(PostgreSQL:=True)
-        Try
-            NewTP(f, "A", "Partner A")
-            NewTP(f, "B", "Partner B")
-            NewLT(f, "EPAL", "Europalette")
-            Dim a As Integer = KeyOf("tauschpartner", "A"), b As Integer = KeyOf("tauschpartner", "B")
-            Dim l As Integer = KeyOf("ladungstraeger", "EPAL")
-            Book(a, b, l, #6/1/2020#, 30, 10)
-            f.dtpabdatum.Value = #5/1/2020#
-            f.cb_abdatum.Checked = True
-            f.grdTauschpartner.CurrentCell = RowOf(f.grdTauschpartner, a).Cells("kurzbez")
-            f.btnmakemain.PerformClick()
-            f.grdTauschpartner.SelectAll()
-            Application.DoEvents()
-            Assert.Equal(1, f.grdKonto.Rows.Count)
-            Assert.Equal(10L, CLng(f.grdKontosummebetween.Rows(0).Cells("Ausgang").Value))
-            Assert.Equal(30L, CLng(f.grdKonto.Rows(0).Cells("Eingang").Value))
-            Assert.Equal(ml.getML("grdKontoColumnltinput"), f.grdKonto.Columns("Eingang").HeaderText)
-            Dim sum As DataGridView = f.grdKontoSumme
-            Assert.Equal(20L, CLng(sum.Rows(0).Cells("Saldo").Value))
-            ' stock 50 typed: the opening stock kept is 50 - 30 + 10, and 50 shows after a refresh
-            sum.CurrentCell = sum.Rows(0).Cells("Bestand")
-            sum.EditingControl.Text = "50"
-            sum.EndEdit()
-            Assert.Equal(30L, CLng(Scalar("SELECT value FROM bestand WHERE tp_key = " & a & " AND lt_key = " & l)))
-            sum.CurrentCell = sum.Rows(0).Cells("minvalue")
-            sum.EditingControl.Text = "60"
-            sum.EndEdit()
-            f.btnmakemain.PerformClick()
-            f.grdTauschpartner.SelectAll()
-            Application.DoEvents()
-            Assert.Equal(50L, CLng(f.grdKontoSumme.Rows(0).Cells("Bestand").Value))
             Assert.Equal(Color.Red, f.grdKontoSumme.Rows(0).Cells("Bestand").Style.BackColor)
         Finally
             f.Close()
