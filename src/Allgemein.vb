@@ -260,6 +260,19 @@ Module Allgemein
     End Function
 
     ''' <summary>
+    ''' Opens a file or folder with the program the system has for it. Mono's shell start throws
+    ''' instead of passing it on to xdg-open, so there it goes to xdg-open directly, as a path of
+    ''' the system.
+    ''' </summary>
+    Public Sub OpenWithSystem(ByVal Target As String)
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            Process.Start("xdg-open", """" & Target.Replace("\", "/") & """")
+        Else
+            Process.Start(Target)
+        End If
+    End Sub
+
+    ''' <summary>
     ''' Shows and logs the errors of a database create or refresh; nothing when there are none.
     ''' </summary>
     Public Sub ShowLogText(ByVal LogText As String, ByVal DBName As String, ByVal DBType As String)

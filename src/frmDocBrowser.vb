@@ -72,13 +72,7 @@ Public Class frmDocBrowser
     End Sub
 
     Private Sub btnexplore_Click(sender As System.Object, e As System.EventArgs) Handles btnexplore.Click
-        ' Mono's shell start of a folder throws instead of passing it on to xdg-open, so there the
-        ' folder goes to xdg-open directly, as a path of the system.
-        If Environment.OSVersion.Platform = PlatformID.Unix Then
-            Process.Start("xdg-open", """" & DocPath.Replace("\", "/") & """")
-        Else
-            Process.Start(DocPath)
-        End If
+        OpenWithSystem(DocPath)
     End Sub
 
     Private Sub btntagqr2doc_Click(sender As Object, e As System.EventArgs) Handles btntagqr2doc.Click

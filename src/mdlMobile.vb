@@ -91,13 +91,7 @@ Module mdlMobile
         Dim LogFile As String = WriteLog(MobilLogName, "")
         If LogFile = "" Then Exit Sub
         Try
-            ' Mono's shell start of a file throws instead of passing it on to xdg-open, so there the
-            ' file goes to xdg-open directly.
-            If Environment.OSVersion.Platform = PlatformID.Unix Then
-                Process.Start("xdg-open", """" & LogFile & """")
-            Else
-                Process.Start(LogFile)
-            End If
+            OpenWithSystem(LogFile)
         Catch ex As Exception
         End Try
     End Sub
