@@ -11,9 +11,9 @@ Public Class MultiLanguage
     Public Function getSavedLang(Optional ByVal sFile As String = "") As String
         Dim gLines() As String
         If sFile = "" Then
-            gLines = IO.File.ReadAllLines(gLangFile, Encoding.UTF7)
+            gLines = IO.File.ReadAllLines(gLangFile, Encoding.UTF8)
         Else
-            gLines = IO.File.ReadAllLines(sFile, Encoding.UTF7)
+            gLines = IO.File.ReadAllLines(sFile, Encoding.UTF8)
         End If
         Return gLines(0)
     End Function
@@ -28,7 +28,7 @@ Public Class MultiLanguage
         Dim lstLangs As New List(Of String) 'Contains all Languages which are loaded
         If getLangCount(sFile) > 0 Then 'If there are defined languages in the File.
             Dim allLines() As String
-            allLines = IO.File.ReadAllLines(sFile, Encoding.UTF7) 'Read the Langfile
+            allLines = IO.File.ReadAllLines(sFile, Encoding.UTF8) 'Read the Langfile
             For i As Integer = 0 To UBound(allLines)
                 If allLines(i).StartsWith(";[") Then
                     allLines(i) = allLines(i).Substring(2).ToString
@@ -326,7 +326,7 @@ Public Class MultiLanguage
                         Dim content() As String = Element.Name.ToString.Split("_")
                         ' Substring(3) assumes the name starts with "btn".
                         Dim lang As String = Init.ml.getML(content(0).Substring(3))
-                        lang = IIf(lang = "Error4", "", lang)
+                        lang = IIf(lang = "Error4" OrElse lang = "Text not found '" & content(0).Substring(3) & "'", "", lang)
                         Dim tip As New ToolTip
                         tip.SetToolTip(Element, lang)
                     End If
@@ -341,7 +341,7 @@ Public Class MultiLanguage
                     Else
                         Element.Text = ""
                         Dim lang As String = Init.ml.getML(Element.Name.ToString.Substring(2))
-                        lang = IIf(lang = "Error4", "", lang)
+                        lang = IIf(lang = "Error4" OrElse lang = "Text not found '" & Element.Name.ToString.Substring(2) & "'", "", lang)
                         Dim tip As New ToolTip
                         tip.SetToolTip(Element, lang)
                     End If
@@ -355,7 +355,7 @@ Public Class MultiLanguage
                     Else
                         Element.Text = ""
                         Dim lang As String = Init.ml.getML(Element.Name.ToString.Substring(2))
-                        lang = IIf(lang = "Error4", "", lang)
+                        lang = IIf(lang = "Error4" OrElse lang = "Text not found '" & Element.Name.ToString.Substring(2) & "'", "", lang)
                         Dim tip As New ToolTip
                         tip.SetToolTip(Element, lang)
                     End If
