@@ -68,6 +68,7 @@ Public Class SetupListFromTabControl
             For I As Integer = 0 To .TabPages.Count - 1
                 If .TabPages(I).Name = ItemName Then
                     Dim Index As Integer = I
+                    lstEinstellungen.CurrentCell = lstEinstellungen.Rows(Index).Cells("Text")
                     lstEinstellungen.Rows(Index).Selected = True
                     .SelectedIndex = Index
                     lstEinstellungen.Focus()
