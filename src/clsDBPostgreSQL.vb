@@ -105,6 +105,8 @@ Public Class clsDBPostgreSQL
         Catch
             sErrorMsg = Err.Description & vbCrLf
             Err.Clear()
+            mcLocalCommand.Dispose()
+            DBLocalConnection.Dispose()
             Return sErrorMsg
         End Try
 
@@ -181,9 +183,12 @@ Public Class clsDBPostgreSQL
         If SubpressPostgreNestedLoops Then stm = "SET enable_nestloop = false; " + stm + "; SET enable_nestloop = true;"
 
         DBConnection.Open()
-        Dim da As NpgsqlDataAdapter = New NpgsqlDataAdapter(stm, constring)
-        da.Fill(ds, tablename)
-        DBConnection.Close()
+        Try
+            Dim da As NpgsqlDataAdapter = New NpgsqlDataAdapter(stm, constring)
+            da.Fill(ds, tablename)
+        Finally
+            DBConnection.Close()
+        End Try
     End Sub
 
     Function ExecuteNonQuery(ByVal stm As String, Optional ByRef Last_insert_key As Integer = -1, Optional ByVal stayopen As Boolean = False, Optional ByVal isopen As Boolean = False) As Boolean Implements IDBSpecial.ExecuteNonQuery
