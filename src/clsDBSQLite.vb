@@ -112,8 +112,12 @@ Public Class clsDBSQLite
     Public Sub FillDatasetWithDataAdapter(ByVal stm As String, ByRef ds As DataSet, ByVal tablename As String, Optional ByVal SubpressPostgreNestedLoops As Boolean = False) Implements IDBSpecial.FillDatasetWithDataAdapter
         DBConnection.Open()
         Dim da As New SQLiteDataAdapter(stm, constring())
-        da.Fill(ds, tablename)
-        DBConnection.Close()
+        Try
+            da.Fill(ds, tablename)
+        Finally
+            da.Dispose()
+            DBConnection.Close()
+        End Try
     End Sub
     Public Function ExecuteNonQuery(ByVal stm As String, Optional ByRef Last_insert_key As Integer = -1, Optional ByVal stayopen As Boolean = False, Optional ByVal isopen As Boolean = False) As Boolean Implements IDBSpecial.ExecuteNonQuery
         Try
