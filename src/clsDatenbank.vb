@@ -333,8 +333,7 @@ Public Class clsDatenbank
     Public Function AnfangsbestandKill(ByVal tp_key As Integer, ByVal lt_key As Integer) As Boolean
         Try
             Dim st As String = "DELETE FROM bestand WHERE tp_key = " & tp_key & " AND lt_key = " & lt_key
-            DBSpecial.ExecuteNonQuery(st)
-            Return True
+            Return DBSpecial.ExecuteNonQuery(st)
         Catch
             Return False
         End Try
@@ -718,6 +717,9 @@ Public Class clsDatenbank
         Dim CurConn As New List(Of clsDBConnections)
         Dim DeadConn As New List(Of clsDBConnections)
         CurConn = ConnectionsGet()
+        If IsNothing(CurConn) Then
+            Return DeadConn
+        End If
         For Each c As clsDBConnections In CurConn
             For Each l As clsDBConnections In LastConn
                 If c.id = l.id And c.tick = l.tick Then
