@@ -162,8 +162,8 @@ Public Class clsMobileconnection
     Try
       Dim strSQL As String = ""
       strSQL = "DELETE FROM mobil_connections WHERE key = " & _key
-      ' The result of ExecuteNonQuery is ignored; only an exception makes Kill return False.
-      Database.DBSpecial.ExecuteNonQuery(strSQL, -1, False, False)
+      ' A failed ExecuteNonQuery or an exception makes Kill return False.
+      If Not Database.DBSpecial.ExecuteNonQuery(strSQL, -1, False, False) Then Return False
       Return True
     Catch
       Return False
