@@ -83,6 +83,7 @@ Public Class clsUserlist
                 strSQL = "DELETE FROM userlist WHERE key = " & yKey
                 Database.DBSpecial.ExecuteNonQuery(strSQL, -1, False, False)
             Next
+            iErasedKeys.Clear()
 
             For Each UserlistData In Me.Data
                 If UserlistData.changed Then
@@ -94,7 +95,8 @@ Public Class clsUserlist
                         strSQL = "INSERT INTO userlist (userfield_number, value) VALUES (" & _
                         iUserfieldNo & ", '" & SQLConform(UserlistData.value) & "')"
                     End If
-                    Database.DBSpecial.ExecuteNonQuery(strSQL, -1, False, False)
+                    Database.DBSpecial.ExecuteNonQuery(strSQL, UserlistData.key, False, False)
+                    UserlistData.changed = False
                 End If
             Next
             Return True
