@@ -67,6 +67,7 @@ Public Class frmAutoSort
         btnsortadddtolist.Enabled = False
         btnsorteraselog.Enabled = False
         btnsortcopylog.Enabled = False
+        lv_jobs.Enabled = False
         Me.Cursor = Cursors.AppStarting
         Dim lv_jobs_sel_items = lv_jobs.Items
         Dim lv_jobs_sel_items_count As Integer = lv_jobs_sel_items.Count
@@ -88,6 +89,7 @@ Public Class frmAutoSort
             ' items, item 2 gives 2 * 66.25 = 132.5, which rounds to 132.
             Dim w1 As Integer = current_item_count * (pic_Progress.Width / lv_jobs_sel_items_count)
             g.FillRectangle(Brushes.Blue, 0, 0, w1, pic_Progress.Height)
+            g.Dispose()
             ' The abort click is handled here. It sets SortAborted, which is checked right after,
             ' so a run stops only between two files.
             Application.DoEvents()
@@ -103,6 +105,7 @@ Public Class frmAutoSort
         btnsortadddtolist.Enabled = True
         btnsorteraselog.Enabled = True
         btnsortcopylog.Enabled = True
+        lv_jobs.Enabled = True
         btnsortstartend.Image = My.Resources.control
         pic_Progress.Image = Nothing
         LogUpdate(ml.getML("sortlog002"))
@@ -151,6 +154,7 @@ Public Class frmAutoSort
 
     'Bei Größenänderung der Jobliste Hintergrundbild neuzeichnen
     Private Sub lv_jobs_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles lv_jobs.Resize
+        If lv_jobs.BackgroundImage IsNot Nothing Then lv_jobs.BackgroundImage.Dispose()
         lv_jobs.BackgroundImage = Nothing
         ' The redraw waits for the next 250 ms tick instead of running on every resize event.
         tmrListViewResize.Start()
@@ -423,10 +427,13 @@ Public Class frmAutoSort
             .StartInfo.UseShellExecute = False
             .StartInfo.CreateNoWindow = True
             .Start()
+            .BeginOutputReadLine()
+            .BeginErrorReadLine()
             ' The UI thread blocks here until Ghostscript exits, and pages are looked up only
             ' afterwards.
             .WaitForExit()
         End With
+        objProcess.Dispose()
 
         Dim page As New List(Of String)
         Dim pngPage As String
@@ -532,6 +539,7 @@ Public Class frmAutoSort
             ' rounded).
             Dim w1 As Integer = (x + 1) * (pic_Progress.Width / (maxCount + 1))
             g.FillRectangle(Brushes.Blue, 0, 0, w1, pic_Progress.Height)
+            g.Dispose()
             Application.DoEvents()
         Next
 
@@ -551,7 +559,7 @@ Public Class frmAutoSort
             If (x.Position.Y >= 0) And (x.Position.Y < lv_jobs.Height) Then
                 x.Text = x.Tag
                 Dim CropForm As Integer = 0
-                While (TextRenderer.MeasureText(x.Text, lv_jobs.Font).Width > (lv_jobs.Width - 30))
+                While (TextRenderer.MeasureText(x.Text, lv_jobs.Font).Width > (lv_jobs.Width - 30)) AndAlso (CropForm <= x.Tag.ToString.Length)
                     ' This cuts CropForm characters from the middle and puts "..." there. It
                     ' repeats until the text fits the list width minus 30.
                     x.Text = x.Tag.ToString.Remove((x.Tag.ToString.Length - CropForm) / 2, CropForm)
@@ -571,6 +579,7 @@ Public Class frmAutoSort
 
     'Hintergrundbild zeichnen und Spaltenbreite anpassen
     Private Sub lv_jobsContentRefresh()
+        If lv_jobs.BackgroundImage IsNot Nothing Then lv_jobs.BackgroundImage.Dispose()
         lv_jobs.BackgroundImage = Nothing
         If lv_jobs.Items.Count = 0 Then
             Dim image_ratio As Integer = False
@@ -601,6 +610,8 @@ Public Class frmAutoSort
             image_left += image_offcet / 2
             image_top += image_offcet / 2
             g.DrawImage(viewImage, image_left, image_top)
+            g.Dispose()
+            viewImage.Dispose()
             lv_jobs.BackgroundImage = viewTarget
         End If
         If lv_jobs.Columns.Count > 0 Then SetColumnWidth()
