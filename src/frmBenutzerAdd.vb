@@ -25,7 +25,7 @@ Public Class frmBenutzerAdd
             If testbenutzer.key <> Benutzer.key Or testbenutzer.key = 0 And Benutzer.key = 0 Then
                 ' Names are compared case-insensitively, so "Admin" and "ADMIN" count as
                 ' duplicates.
-                If testbenutzer.benutzername.ToUpper = Benutzer.benutzername.ToUpper Then
+                If testbenutzer.benutzername.Trim.ToUpper = Benutzer.benutzername.Trim.ToUpper Then
                     MessageBox.Show(ml.getML("message008"), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
@@ -52,7 +52,7 @@ Public Class frmBenutzerAdd
                 End If
             Next
         Else
-            Benutzer.benutzername = Benutzer.benutzername
+            Benutzer.benutzername = Benutzer.benutzername.Trim
             frmEinstellungenDB.tmpEinstellungen.colBenutzer.Add(Benutzer)
         End If
 

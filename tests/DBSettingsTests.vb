@@ -217,6 +217,8 @@ Public Class DBSettingsTests
                    Assert.Equal(ml.getML("message010"), LastMessage())
                    AddUser(d, "MEIER", "pass3")
                    Assert.Equal(ml.getML("message008"), LastMessage())
+                   AddUser(d, "meier ", "pass3")
+                   Assert.Equal(ml.getML("message008"), LastMessage())
                    AddUser(d, "lehmann", "pass")
                    Assert.Equal(ml.getML("message009"), LastMessage())
                    Assert.Equal({"meier", "schulz"}, d.tmpEinstellungen.colBenutzer.Select(Function(b) b.benutzername))
