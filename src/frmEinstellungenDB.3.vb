@@ -439,7 +439,7 @@ Partial Public Class frmEinstellungenDB
     Private Sub tb_DBPort_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles tb_DBPort.Validating
         Dim tmpPortInt As Integer
         If IsNumeric(tb_DBPort.Text) Then
-            tmpPortInt = CInt(tb_DBPort.Text)
+            tmpPortInt = CInt(Math.Max(Math.Min(CDbl(tb_DBPort.Text), 65536), 0))
         Else
             tmpPortInt = 0
         End If
