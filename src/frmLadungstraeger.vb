@@ -63,7 +63,11 @@ Public Class frmLadungstraeger
         ' saved, not removed here.
         If MessageBox.Show(ml.getML("message015"), My.Application.Info.Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.No Then
             LT.killed = True
-            LT.Update()
+            If LT.Update = False Then
+                LT.killed = False
+                MessageBox.Show(ml.getML("message006"), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                Return
+            End If
             Me.Close()
         End If
     End Sub
@@ -93,23 +97,28 @@ Public Class frmLadungstraeger
         If ofd.FileName = "" Then Return
 
         Dim i As Image = Image.FromFile(ofd.FileName)
-        Dim resizedImg As Image = ResizeImage(i, New Size(250, 250), True)
+        Dim resizedImg As Image = Nothing
+        Try
+            resizedImg = ResizeImage(i, New Size(250, 250), True)
 
-        Dim Memstream As New MemoryStream
-        resizedImg.Save(Memstream, Imaging.ImageFormat.Jpeg)
+            Dim Memstream As New MemoryStream
+            resizedImg.Save(Memstream, Imaging.ImageFormat.Jpeg)
 
-        'base64-Version erstellen
-        LT.image = Convert.ToBase64String(Memstream.GetBuffer)
+            'base64-Version erstellen
+            LT.image = Convert.ToBase64String(Memstream.ToArray)
 
-        Dim imageConverter As New System.Drawing.ImageConverter()
+            Dim imageConverter As New System.Drawing.ImageConverter()
 
-        ' The picture box shows the image decoded from the stored string, so it matches what will
-        ' be saved.
-        Me.pb_ltimage.Image = DirectCast(imageConverter.ConvertFrom(System.Convert.FromBase64String(LT.image)), Image)
+            ' The picture box shows the image decoded from the stored string, so it matches what will
+            ' be saved.
+            Me.pb_ltimage.Image = DirectCast(imageConverter.ConvertFrom(System.Convert.FromBase64String(LT.image)), Image)
 
-        ofd = Nothing
-        ' Image.FromFile keeps the file locked until the image is disposed.
-        i.Dispose()
+            ofd = Nothing
+        Finally
+            If resizedImg IsNot Nothing Then resizedImg.Dispose()
+            ' Image.FromFile keeps the file locked until the image is disposed.
+            i.Dispose()
+        End Try
 
     End Sub
 
