@@ -247,14 +247,14 @@ Partial Public Class frmMain
     Private Sub frmMain_Load(sender As Object, e As EventArgs) Handles MyClass.Load
 
         ' Index 0 is the program path, so parsing starts at 1. Matching is case-insensitive.
-        ' Passing the same switch twice makes Dictionary.Add throw ArgumentException.
+        ' Passing the same switch twice leaves a single entry for it.
         Dim cCount As Integer = Environment.GetCommandLineArgs().ToArray.Count()
         If cCount - 1 >= 1 Then
             For i As Integer = 1 To cCount - 1
                 Select Case Environment.GetCommandLineArgs().ToArray(i).ToLower
-                    Case "-noautoconnect" : StartParams.Add("NoAutoconnect", "True")
-                    Case "-sqlitesyncoff" : StartParams.Add("SQLiteSyncOff", "True")
-                    Case "-sqlitejournalpresist" : StartParams.Add("SQLiteJournalPresist", "True")
+                    Case "-noautoconnect" : StartParams("NoAutoconnect") = "True"
+                    Case "-sqlitesyncoff" : StartParams("SQLiteSyncOff") = "True"
+                    Case "-sqlitejournalpresist" : StartParams("SQLiteJournalPresist") = "True"
                 End Select
             Next
         End If
