@@ -342,7 +342,7 @@ Partial Public Class frmMain
 
     Private Sub grdKonto_CellFormatting(ByVal sender As Object, ByVal e As DataGridViewCellFormattingEventArgs) Handles grdKonto.CellFormatting
         If grdKonto.Columns(e.ColumnIndex).Name = "zeit" Or grdKonto.Columns(e.ColumnIndex).Name = "create_time" Or grdKonto.Columns(e.ColumnIndex).Name = "edit_time" Then
-            If Not e.Value Is Nothing Then
+            If Not e.Value Is Nothing AndAlso Not IsDBNull(e.Value) Then
                 ' Only the displayed text changes; the cell keeps its numeric timestamp, so the
                 ' sort by zeit orders by that number.
                 e.Value = GetDateFromTimestamp(CLng(e.Value))
