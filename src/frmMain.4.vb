@@ -513,7 +513,11 @@ Partial Public Class frmMain
 
     'Bild löschen, wenn Mouse das Feld verlässt
     Private Sub grdLadungstraeger_CellMouseLeave(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles grdLadungstraeger.CellMouseLeave
-        If Not IsNothing(Controls.Item("ltpic")) Then Controls.Item("ltpic").Dispose()
+        If Not IsNothing(Controls.Item("ltpic")) Then
+            Dim ltimage As Image = CType(Controls.Item("ltpic"), PictureBox).Image
+            Controls.Item("ltpic").Dispose()
+            If Not IsNothing(ltimage) Then ltimage.Dispose()
+        End If
     End Sub
 
     'Bild mittels MouseMove zeigen
