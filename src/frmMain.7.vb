@@ -668,7 +668,7 @@ Partial Public Class frmMain
 
         If Not IsNothing(KontoSelectedKeys) Then
 
-            RefreshTransactions(KontoSelectedKeys, currkey)
+            RefreshTransactions(KontoSelectedKeys, KontoCurrentKey)
 
         Else
 
@@ -774,6 +774,8 @@ Partial Public Class frmMain
             ss_register.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
             ss_register.Text = t
         End If
+
+        s.Dispose()
 
     End Sub
 
