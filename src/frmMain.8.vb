@@ -213,15 +213,15 @@ Partial Public Class frmMain
         If Not IsNothing(Controls("grdToolTip")) Then
             ' Brings the note above the grids, which are added to the form earlier.
             Controls("grdToolTip").BringToFront()
-            ' Cursor.Position is in screen coordinates, so subtracting the form's location gives a
-            ' position relative to the form's outer edge. For example, cursor Y 500 with the form
-            ' at Y 100 gives top 390 (10 px above the pointer).
-            Dim top As Integer = Cursor.Position.Y - Me.Location.Y - 10
+            ' Cursor.Position is in screen coordinates, so PointToClient converts it to a
+            ' position relative to the form's client area. For example, a client cursor Y of
+            ' 400 gives top 390 (10 px above the pointer).
+            Dim top As Integer = Me.PointToClient(Cursor.Position).Y - 10
             ' Keeps the note's bottom edge at least 20 px above the status strip.
             If (top + Controls("grdToolTip").Height) > Me.Height - ss_palkto.Height - 20 Then
                 top = Me.Height - ss_palkto.Height - 20 - Controls("grdToolTip").Height
             End If
-            Dim left As Integer = Cursor.Position.X - Me.Location.X + 10
+            Dim left As Integer = Me.PointToClient(Cursor.Position).X + 10
             ' Keeps the note's right edge at least 20 px inside the form's width.
             If (left + Controls("grdToolTip").Width) > Me.Width - 20 Then
                 left = Me.Width - 20 - Controls("grdToolTip").Width
