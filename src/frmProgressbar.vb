@@ -23,7 +23,9 @@ Public Class frmProgressbar
         auto_close = False
 
         'fill progress bar
-        pic_Progress.CreateGraphics.FillRectangle(Brushes.Blue, 0, 0, Value * (pic_Progress.Width / MaxValue), pic_Progress.Height)
+        Using progressGraphics As Graphics = pic_Progress.CreateGraphics
+            progressGraphics.FillRectangle(Brushes.Blue, 0, 0, Value * (pic_Progress.Width / MaxValue), pic_Progress.Height)
+        End Using
         ' Lets a user close be processed here; FormClosed then sets auto_close, so False means the
         ' user stopped.
         Application.DoEvents()
