@@ -102,7 +102,11 @@ Public Class frmTauschpartner
                 Exit Sub
             End If
             TP.killed = True
-            TP.Update()
+            If Not TP.Update Then
+                TP.killed = False
+                MessageBox.Show(ml.getML("message007"), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                Exit Sub
+            End If
 
             ' A partner marked as killed must not remain the default or main partner, so both keys
             ' are reset to 0 when they point at it.
