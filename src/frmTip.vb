@@ -50,6 +50,7 @@ Public Class frmTip
             ' A resource that is not a bitmap throws here and counts as absent.
             Dim img As Bitmap = My.Resources.Resources.ResourceManager.GetObject(ResourceName)
             If img Is Nothing Then Return False
+            img.Dispose()
         Catch ex As Exception
             Return False
         End Try
