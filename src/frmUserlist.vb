@@ -144,6 +144,7 @@ Public Class frmUserlist
     End Sub
 
     Private Sub frmUserlist_FormClosing(sender As System.Object, e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
+        If IsNothing(Userlist) Then Exit Sub
         If CloseWithOk Then
             If Userlist.DataChanged Then
                 Me.Cursor = Cursors.WaitCursor
