@@ -37,7 +37,7 @@ Module mdlSQL
             row1 = IIf(i = 1, "1", "2")
             row2 = IIf(i = 1, "2", "1")
             'SubQuery formulieren
-            SubQ &= String.Format("Select bewegungen_kopf.key,tp{0}_key As awd_tp_key, tp{1}_key As azwd_tp_key, bewegungen.lt_key As lt_key, tp{0}_lt As Eingang, tp{1}_lt As Ausgang, (tp{0}_lt * tp{0}_lt_multi) As vEingang, (tp{1}_lt * tp{1}_lt_multi) As vAusgang FROM bewegungen INNER JOIN bewegungen_kopf On bewegungen_kopf.key = bewegungen.bewegungen_kopf_key WHERE tp{0}_key = " & tp_key & " AND lt_key In (" & lt_keys & ")" & filterdatumbis & filterfelder, row1, row2)
+            SubQ &= String.Format("Select bewegungen.key As key,tp{0}_key As awd_tp_key, tp{1}_key As azwd_tp_key, bewegungen.lt_key As lt_key, tp{0}_lt As Eingang, tp{1}_lt As Ausgang, (tp{0}_lt * tp{0}_lt_multi) As vEingang, (tp{1}_lt * tp{1}_lt_multi) As vAusgang FROM bewegungen INNER JOIN bewegungen_kopf On bewegungen_kopf.key = bewegungen.bewegungen_kopf_key WHERE tp{0}_key = " & tp_key & " AND lt_key In (" & lt_keys & ")" & filterdatumbis & filterfelder, row1, row2)
             SubQ &= IIf(i = 1, " UNION ", "")
         Next
         'Formulierte tp_keys zurückgeben
@@ -187,7 +187,7 @@ Module mdlSQL
             "FROM (" & _
              "Select Sums.tp_key, Sums.lt_key, bestand.value + Sum(subSumEingang) - Sum(subSumAusgang) As value, bestand.minvalue As minvalue " & _
              "FROM (" & q & ") As Sums " & _
-             "INNER JOIN bestand On bestand.lt_key = Sums.lt_key And bestand.tp_key = Sums.tp_key " & _
+             "INNER JOIN bestand On bestand.lt_key = Sums.lt_key And bestand.tp_key = Sums.tp_key And bestand.minvalue > 0 " & _
              "GROUP by Sums.lt_key, Sums.tp_key, bestand.value, bestand.minvalue" & _
             ") As Final WHERE value-minvalue < 1"
         Return q

@@ -147,6 +147,15 @@ Public Class PartnersTests
         f.btnLadungstraegerNew.PerformClick()
     End Sub
 
+    ''' <summary>The note shown while the mouse is on a carrier's row header.</summary>
+    Private Shared Function RowNote(f As frmMain, key As Integer) As String
+        GetType(frmMain).GetMethod("grdTP_LT_CellMouseEnter", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f.grdLadungstraeger, New DataGridViewCellEventArgs(-1, RowOf(f.grdLadungstraeger, key).Index)})
+        If f.Controls("grdToolTip") Is Nothing Then Return ""
+        Dim text As String = f.Controls("grdToolTip").Text
+        f.Controls("grdToolTip").Dispose()
+        Return text
+    End Function
+
     Private Shared Function RowOf(grd As DataGridView, key As Integer) As DataGridViewRow
         Return grd.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells("key").Value) = key)
     End Function
@@ -404,6 +413,19 @@ Public Class PartnersTests
             Assert.True(f.cb_abdatum.Checked)
             Assert.False(f.cb_bisdatum.Checked)
             Assert.Equal(#6/2/2020#, f.dtpabdatum.Value)
+
+            ' One booking with two equal lines of the same carrier counts both: C's balance turns
+            ' from -3 to +1.
+            Dim twice As New clsBuchung(a, c, #6/3/2020#)
+            twice.AddBewegung(0, l, 2, 1, 0, 1, "")
+            twice.AddBewegung(0, l, 2, 1, 0, 1, "")
+            Assert.True(twice.UpdateComplete())
+            f.grdTauschpartner.CurrentCell = RowOf(f.grdTauschpartner, a).Cells("kurzbez")
+            f.btnmakemain.PerformClick()
+            f.cb_tpsaldofilter.CheckState = CheckState.Unchecked
+            Assert.Equal("B,C", Kurzbez(f.grdTauschpartner))
+            f.cb_tpsaldofilter.CheckState = CheckState.Checked
+            Assert.Equal("", Kurzbez(f.grdTauschpartner))
         Finally
             f.Close()
         End Try
@@ -456,6 +478,18 @@ Public Class PartnersTests
             Assert.Equal(50L, CLng(f.grdKontoSumme.Rows(0).Cells("Bestand").Value))
             Assert.Equal(60L, CLng(f.grdKontoSumme.Rows(0).Cells("minvalue").Value))
             Assert.Equal(Color.Red, f.grdKontoSumme.Rows(0).Cells("Bestand").Style.BackColor)
+
+            ' A's opening stock of a second carrier has no reorder level, B's has one: A's stock
+            ' of it below zero gives no alarm.
+            NewLT(f, "GIBO", "Gitterbox")
+            Dim g As Integer = KeyOf("ladungstraeger", "GIBO")
+            Book(a, b, g, #6/2/2020#, 0, 5)
+            Database.AnfangsbestandSet(a, g, 0)
+            Database.AnfangsbestandSet(b, g, 10)
+            Database.MeldebestandSet(b, g, 5)
+            f.btnmakemain.PerformClick()
+            Assert.Contains(ml.getML("rowstatemeldebestand"), RowNote(f, l))
+            Assert.DoesNotContain(ml.getML("rowstatemeldebestand"), RowNote(f, g))
         Finally
             f.Close()
         End Try
