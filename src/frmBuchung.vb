@@ -921,18 +921,22 @@ Public Class frmBuchung
         End If
     End Sub
     Private Sub grdBuchung_CellMouseLeave(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles grdBuchung.CellMouseLeave
-        If Not IsNothing(Me.Controls("ltpic")) Then Me.Controls("ltpic").Dispose()
+        If Not IsNothing(Me.Controls("ltpic")) Then
+            Dim ltimage As Image = CType(Me.Controls("ltpic"), PictureBox).Image
+            Me.Controls("ltpic").Dispose()
+            If Not IsNothing(ltimage) Then ltimage.Dispose()
+        End If
     End Sub
     Private Sub grdBuchung_CellMouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles grdBuchung.CellMouseMove
         If Not IsNothing(Me.Controls("ltpic")) Then
-            ' The cursor position is in screen coordinates. Subtracting the form location gives a
-            ' position relative to the form's outer edge, 10 px above and right of the pointer.
-            Dim iTop As Integer = (System.Windows.Forms.Cursor.Position.Y - Me.Location.Y) - 10
+            ' The cursor position is in screen coordinates. PointToClient gives a position
+            ' relative to the form's client area, 10 px above and right of the pointer.
+            Dim iTop As Integer = Me.PointToClient(System.Windows.Forms.Cursor.Position).Y - 10
             ' Keeps the picture 50 px above the form's bottom. With Height 750 and a 200 px
             ' picture, iTop 600 becomes 500.
             If iTop + Me.Controls("ltpic").Height > Me.Height - 50 Then iTop = Me.Height - 50 - Me.Controls("ltpic").Height
             Me.Controls("ltpic").Top = iTop
-            Me.Controls("ltpic").Left = (System.Windows.Forms.Cursor.Position.X - Me.Location.X) + 10
+            Me.Controls("ltpic").Left = Me.PointToClient(System.Windows.Forms.Cursor.Position).X + 10
             Me.Controls("ltpic").Visible = True
             Me.Controls("ltpic").BringToFront()
         End If

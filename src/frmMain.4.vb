@@ -526,13 +526,13 @@ Partial Public Class frmMain
             Controls.Item("ltpic").BringToFront()
 
             'nicht über Bildschirmrand hinaus
-            Dim top As Integer = System.Windows.Forms.Cursor.Position.Y - Location.Y - 10
+            Dim top As Integer = PointToClient(System.Windows.Forms.Cursor.Position).Y - 10
             If top + Controls.Item("ltpic").Height > Height - ss_palkto.Height - 20 Then       'Nur, wenn unterer Bildschirmrand überschritten
                 top = Height - ss_palkto.Height - 20 - Controls.Item("ltpic").Height
             End If
 
             Controls.Item("ltpic").Top = top
-            Controls.Item("ltpic").Left = CInt(System.Windows.Forms.Cursor.Position.X) - Location.X + 10
+            Controls.Item("ltpic").Left = PointToClient(System.Windows.Forms.Cursor.Position).X + 10
             Controls.Item("ltpic").Visible = True
         End If
 
