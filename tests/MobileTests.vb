@@ -109,7 +109,7 @@ Public Class MobileTests
         dlg.tabSetup.SelectedTab = dlg._setupMobile
         Application.DoEvents()
 
-        ' Job 1: without a user the device is refused, with one its QR code is shown and it is listed.
+        ' Without a user the device is refused, with one its QR code is shown and it is listed.
         dlg.btnaddmobile.PerformClick()
         Assert.Equal(ml.getML("message061"), LastMessage())
         Assert.Equal(0, Rows("SELECT * FROM mobil_connections").Count)
@@ -124,7 +124,7 @@ Public Class MobileTests
         Assert.Equal(1, dlg.grdMobileUser.Rows.Count)
         Assert.Equal("Stapler 3", dlg.grdMobileUser.Rows(0).Cells("Tag").Value)
 
-        ' Job 2: a device not yet activated shows its QR code again; remove it; open the log.
+        ' A device not yet activated shows its QR code again; remove it; open the log.
         payload = ""
         dlg.grdMobileUser.CurrentCell = dlg.grdMobileUser.Rows(0).Cells("Tag")
         GetType(frmEinstellungenDB).GetMethod("grdMobileUser_CellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(dlg, {dlg.grdMobileUser, New DataGridViewCellEventArgs(0, 0)})

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Partners, carriers and the account view of the main window (issue 11).
+''' Partners, carriers and the account view of the main window.
 ''' </summary>
 Public Class PartnersTests
 

@@ -41,7 +41,7 @@ Public Class TPchangeTests
     End Sub
 
     <Fact>
-    Public Sub Job1_ChangePartner1OfStoredBooking()
+    Public Sub ChangePartner1OfStoredBooking()
         Dim file As String = NewSQLiteDB()
         Dim a As Integer = NewTP("Alpha"), b As Integer = NewTP("Beta"), c As Integer = NewTP("Gamma")
         Dim dead As Integer = NewTP("Dead", True)
@@ -109,7 +109,7 @@ Public Class TPchangeTests
     End Function
 
     <Fact>
-    Public Sub Job2_UserLockedToPartnerSeesOnlyItsAccount()
+    Public Sub UserLockedToPartnerSeesOnlyItsAccount()
         Dim file As String = NewSQLiteDB()
         Dim a As Integer = NewTP("Alpha"), b As Integer = NewTP("Beta"), c As Integer = NewTP("Gamma")
         Dim lt As Integer = NewLT()
