@@ -163,8 +163,7 @@ Public Class clsMobileconnection
       Dim strSQL As String = ""
       strSQL = "DELETE FROM mobil_connections WHERE key = " & _key
       ' A failed ExecuteNonQuery or an exception makes Kill return False.
-      If Not Database.DBSpecial.ExecuteNonQuery(strSQL, -1, False, False) Then Return False
-      Return True
+      Return Database.DBSpecial.ExecuteNonQuery(strSQL, -1, False, False)
     Catch
       Return False
     End Try
