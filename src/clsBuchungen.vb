@@ -18,7 +18,7 @@ Public Class clsBuchung
 
     ''' <summary>
     ''' A line whose bewegung_key is above 0 is an existing row, 0 is not yet inserted, and -1 had
-    ''' its row deleted during the current UpdateBewegungen.
+    ''' its row deleted by UpdateBewegungen; given counts again, it is inserted anew.
     ''' </summary>
     Public bewegungen As New List(Of clsBewegung)
     Public tp1 As New clsTauschpartner
@@ -457,7 +457,7 @@ Public Class clsBuchung
                 ' A failed line does not stop the loop. The remaining lines are still written and
                 ' the result becomes False, so the caller can drop the booking.
                 Try
-                    If bewegung.bewegung_key <> 0 Then
+                    If bewegung.bewegung_key > 0 Then
 
                         ' A stored line whose counts were both set to 0 loses its row. Key -1
                         ' keeps it out of the key list in DeleteErasedBewegungen.
@@ -477,12 +477,13 @@ Public Class clsBuchung
                         End If
 
                     Else
-                        ' A new line without any count is not inserted. This is the same test as
-                        ' IsBewegung.
+                        ' A new or deleted line without any count is not inserted. This is the same
+                        ' test as IsBewegung. Otherwise key 0 lets ExecuteNonQuery return the new key.
                         If bewegung.tp1_lt = 0 And bewegung.tp2_lt = 0 Then
                             sql = ""
                         Else
                             'Bewegungen haben keinen Schlüssel -> Einfügen
+                            bewegung.bewegung_key = 0
                             sql = "INSERT INTO bewegungen (bewegungen_kopf_key, lt_key, tp1_lt, tp1_lt_multi, tp2_lt, tp2_lt_multi, bemerkung) VALUES (" & _
                                      ikopf_key & ", " & _
                                      bewegung.lt_key & ", " & _

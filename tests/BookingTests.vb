@@ -245,6 +245,15 @@ Public Class BookingTests
             Assert.Equal({LT(1)}, bu.bewegungen.Select(Function(x) x.lt_key))
             Assert.Equal({0, 7}, {Saldo(TP(0), TP(1), LT(0)), Saldo(TP(0), TP(1), LT(1))})
             Assert.False(bu.lock)
+            ' A stored line saved with no counts, then given counts again, is stored again.
+            bu.AddBewegung(0, LT(0), 3, 1, 0, 1, "", 0)
+            Assert.True(bu.UpdateComplete())
+            bu.bewegungen(0).tp1_lt = 0
+            Assert.True(bu.UpdateComplete())
+            bu.bewegungen(0).tp1_lt = 5
+            Assert.True(bu.UpdateComplete())
+            Assert.True(bu.UpdateComplete())
+            Assert.Equal({3, 5}, {Saldo(TP(0), TP(1), LT(0)), Saldo(TP(0), TP(1), LT(1))})
         Finally
             Done()
         End Try

@@ -355,6 +355,14 @@ Public Class DBSettingsTests
         Assert.Equal({"Fahrer", "True", "AutoFill", "FillGlobal", "True"},
                      {es.userfield_name(2), es.userfield_active(2).ToString, es.Userfield_FillType(2).ToString, es.Userfield_AutofillType(2).ToString, es.Userfield_FillFromSelection(2).ToString})
         Assert.False(es.userfield_active(3))
+        ' An entry written and then removed from the same list is deleted again.
+        Dim ul As New clsUserlist(1)
+        Dim added As New clsUserlistData With {.value = "KST 300", .changed = True}
+        ul.AddData(added)
+        Assert.True(ul.WriteToDB())
+        ul.RemoveData(added)
+        Assert.True(ul.WriteToDB())
+        Assert.Equal(2, New clsUserlist(1).Data.Count)
     End Sub
 
     <Fact>
